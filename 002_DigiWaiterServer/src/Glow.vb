@@ -8,7 +8,7 @@ Imports System.Threading
 
 Public Class Glow
 
-    Public Sub Glow(ByVal ctrl As Control, ByVal Hovering As Boolean)
+    Public Sub DoGlow(ByVal ctrl As Control, ByVal Hovering As Boolean)
         ' Color variables
         Dim Red1, Green1, Blue1 As Short
         Dim Red2, Green2, Blue2 As Short

@@ -1,5 +1,5 @@
 Module main
-    Public fMain As New MainForm
+    Public fMain As MainForm = My.Forms.MainForm
     Public fSplash As New Splash
     ''' <summary>
     ''' ShowDialog blocks, so the main form starts only after the splash has closed.

@@ -84,6 +84,7 @@ Partial Public Class MainForm
         MyTaxDesc = My.Settings.TaxDescription
         MyTaxIncluded = My.Settings.TaxIncluded
         MyInvoiceTemplate = My.Settings.InvoiceTemplate
+        MyNoPicklists = CInt(My.Settings.NoPicklists)
         tmrPrinter.Interval = CInt(My.Settings.PrintInterval)
 
         'Start listener thread
@@ -143,7 +144,7 @@ Partial Public Class MainForm
 
 
             Try
-                Dim myStream As New System.IO.FileStream(programdata & My.Settings.PartnerLogo, IO.FileMode.Open)
+                Dim myStream As New System.IO.FileStream(Application.StartupPath & "\" & My.Settings.PartnerLogo, IO.FileMode.Open)
                 Dim myBitmap As New Bitmap(myStream)
                 picPartner.Image = myBitmap
                 myStream.Close()

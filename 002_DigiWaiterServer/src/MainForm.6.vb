@@ -526,7 +526,7 @@ Partial Public Class MainForm
     End Function
 
     Private Sub mnuAbout_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuAbout.Click
-        Dim aboutDialog As New frmAbout()
+        Dim aboutDialog As New frmDisclaim()
         aboutDialog.Owner = Me
         aboutDialog.ShowDialog()
     End Sub

@@ -89,7 +89,7 @@ Public Class PrintInvoiceSpecial
         Try
             ' GetHdc locks e.Graphics until ReleaseHdc, and any drawing in between throws. The
             ' Finally releases the handle even when MarginInfo throws.
-            _marginInfo = New MarginInfo(_hdc.ToInt32())
+            _marginInfo = New MarginInfo(_hdc)
         Finally
             e.Graphics.ReleaseHdc(_hdc)
         End Try
@@ -413,7 +413,7 @@ Public Class PrintItem
         ' for one or more of these properties 
         _hdc = e.Graphics.GetHdc()
         Try
-            _marginInfo = New MarginInfo(_hdc.ToInt32())
+            _marginInfo = New MarginInfo(_hdc)
         Finally
             e.Graphics.ReleaseHdc(_hdc)
         End Try
@@ -718,7 +718,7 @@ Public Class PrintProceedTable
         ' for one or more of these properties 
         _hdc = e.Graphics.GetHdc()
         Try
-            _marginInfo = New MarginInfo(_hdc.ToInt32())
+            _marginInfo = New MarginInfo(_hdc)
         Finally
             e.Graphics.ReleaseHdc(_hdc)
         End Try

@@ -188,13 +188,13 @@ Partial Public Class OptionsForm
     Private Sub MouseEnterEvent(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnZoekAfbProg.MouseEnter, btnZoekAfbPrint.MouseEnter
         Dim ctlControl As Control = CType(sender, Control)
         Dim myGlow As New Glow
-        myGlow.ApplyGlow(ctlControl, True)
+        myGlow.DoGlow(ctlControl, True)
     End Sub
 
     Private Sub MouseLeaveEvent(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnZoekAfbProg.MouseLeave, btnZoekAfbPrint.MouseLeave
         Dim ctlControl As Control = CType(sender, Control)
         Dim myGlow As New Glow
-        myGlow.ApplyGlow(ctlControl, False)
+        myGlow.DoGlow(ctlControl, False)
     End Sub
 
     Private Sub btnZoekAfbPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnZoekAfbPrint.Click

@@ -9,7 +9,7 @@ int CreateRoundRectRgn(int x1, int y1, int x2, int y2, int w, int h) { return ++
 int SetWindowRgn(int hwnd, int hrgn, int redraw) { return 1; }
 
 /* gdi32: zero physical offsets; 100 dots per inch for the resolutions (LOGPIXELSX 88, LOGPIXELSY 90). */
-int GetDeviceCaps(long hdc, int index) { return (index == 88 || index == 90) ? 100 : 0; }
+int GetDeviceCaps(void *hdc, int index) { return (index == 88 || index == 90) ? 100 : 0; }
 
 /* winmm: there is no sound device here; the call succeeds. */
 int PlaySound(void *sound, void *module, int flags) { return 1; }
