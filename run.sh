@@ -1,14 +1,15 @@
 #!/usr/bin/env bash
 # ./run.sh test  - installs what the machine lacks, builds everything and runs all tests under
 #                  Mono and Xvfb; the last line is "N passed, N failed".
-# ./run.sh start - installs, builds and starts the server (see README.md).
+# ./run.sh start - installs, builds, prepares what an installer would (the PDF printer, the data
+#                  folder with its database) and starts the server (see README.md).
 set -eu
 cd "$(dirname "$0")"
 export MONO_IOMAP=all
 
 install_missing() {
     local missing="" p sudo=""
-    for p in mono-complete libgdiplus xvfb xauth cups printer-driver-cups-pdf; do
+    for p in mono-complete libgdiplus xvfb xauth cups printer-driver-cups-pdf sqlite3 poppler-utils; do
         dpkg -s "$p" >/dev/null 2>&1 || missing="$missing $p"
     done
     [ -z "$missing" ] && return
@@ -17,24 +18,51 @@ install_missing() {
     DEBIAN_FRONTEND=noninteractive $sudo apt-get install -y --no-install-recommends $missing
 }
 
+# CUPS with the PDF printer as the default printer: printed pages land in ~/PDF.
+setup_printer() {
+    local sudo=""
+    [ "$(id -u)" = 0 ] || sudo=sudo
+    lpstat -r 2>/dev/null | grep -q "scheduler is running" || { $sudo cupsd; sleep 2; }
+    lpstat -p PDF >/dev/null 2>&1 || $sudo lpadmin -p PDF -v cups-pdf:/ -E -P /usr/share/ppd/cups-pdf/CUPS-PDF_opt.ppd
+    $sudo lpadmin -d PDF
+}
+
 # Runs a program on the display, or on a virtual one when there is none.
 on_display() {
     if [ -n "${DISPLAY:-}" ]; then "$@"; else xvfb-run -a -s "-screen 0 1280x1024x24" "$@"; fi
 }
 
 install_missing
+setup_printer
 case "${1:-test}" in
 test)
     dotnet build tests/Tests.vbproj -nologo -v q
-    out=$(mktemp)
-    on_display timeout 1200 mono tests/bin/Debug/xunit.console.exe tests/bin/Debug/Tests.dll -noshadow 2>&1 | tee "$out" || true
-    summary=$(grep -o 'Total: [0-9]*, Errors: [0-9]*, Failed: [0-9]*, Skipped: [0-9]*' "$out" | tail -n 1)
-    rm -f "$out"
-    if [ -z "$summary" ]; then echo "0 passed, 1 failed"; exit 1; fi
-    set -- $(echo "$summary" | tr -dc '0-9 ')
-    failed=$(( $2 + $3 ))
-    echo "$(( $1 - failed - $4 )) passed, $failed failed"
+    # The libraries and the program are tested in two runs: Mono's WinForms serves one window
+    # thread a process, and the program's tests run it on a thread of its own.
+    export PDF_DIR="$HOME/PDF"
+    passed=0 failed=0
+    for part in "-nonamespace Tests.Program" "-namespace Tests.Program"; do
+        home=$(mktemp -d) out=$(mktemp)
+        HOME="$home" on_display timeout 1200 mono tests/bin/Debug/xunit.console.exe tests/bin/Debug/Tests.dll -noshadow $part 2>&1 | tee "$out" || true
+        summary=$(grep -o 'Total: [0-9]*, Errors: [0-9]*, Failed: [0-9]*, Skipped: [0-9]*' "$out" | tail -n 1)
+        rm -rf "$home" "$out"
+        if [ -z "$summary" ]; then failed=$((failed + 1)); continue; fi
+        set -- $(echo "$summary" | tr -dc '0-9 ')
+        passed=$((passed + $1 - $2 - $3 - $4)) failed=$((failed + $2 + $3))
+    done
+    echo "$passed passed, $failed failed"
     [ "$failed" = 0 ]
+    ;;
+start)
+    dotnet build 002_DigiWaiterServer/src/DigiWaiterServer.vbproj -nologo -v q
+    dotnet build stubs/LiveUpdater/LiveUpdater.vbproj -nologo -v q
+    data="$HOME/DigiWaiterServer"
+    mkdir -p "$data"
+    [ -f "$data/digiwaiter.mdb" ] || sqlite3 "$data/digiwaiter.mdb" < 002_DigiWaiterServer/src/digiwaiter.sql
+    [ -f "$data/afbeeldingprog.jpg" ] || cp 002_DigiWaiterServer/src/afbeeldingprog.jpg "$data/"
+    cp stubs/LiveUpdater/bin/Debug/LiveUpdater.exe "$data/"
+    cd 002_DigiWaiterServer/src/bin/Debug
+    on_display mono DigiWaiterServer.exe
     ;;
 *)
     echo "usage: $0 test|start" >&2

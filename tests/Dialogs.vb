@@ -11,10 +11,12 @@ Public NotInheritable Class Dialogs
     Public ReadOnly Messages As New List(Of String)
     Private ReadOnly _answer As Action(Of Form, String)
     Private ReadOnly _timer As New Timer With {.Interval = 50}
+    Private ReadOnly _invoker As New Control
     Private _pending As Boolean
 
     Public Sub New(ByVal answer As Action(Of Form, String))
         _answer = answer
+        _invoker.CreateControl()
         AddHandler _timer.Tick, AddressOf Tick
         _timer.Start()
     End Sub
@@ -29,13 +31,13 @@ Public NotInheritable Class Dialogs
         If _pending OrElse top Is Nothing OrElse top.DialogResult <> DialogResult.None Then Return
         Dim text As String = TextOf(top)
         Messages.Add(text)
-        ' The answer runs from the form's message loop, so a window that it opens in turn is
-        ' answered by a later tick.
+        ' The answer runs from the message loop, so a window that it opens in turn is answered by a
+        ' later tick.
         _pending = True
-        top.BeginInvoke(Sub()
-                            _pending = False
-                            _answer(top, text)
-                        End Sub)
+        _invoker.BeginInvoke(New MethodInvoker(Sub()
+                                                   _pending = False
+                                                   If Not top.IsDisposed Then _answer(top, text)
+                                               End Sub))
     End Sub
 
     ''' <summary>The text of a message box (Mono keeps it in a private field), else the caption.</summary>
@@ -56,5 +58,6 @@ Public NotInheritable Class Dialogs
 
     Public Sub Dispose() Implements IDisposable.Dispose
         _timer.Dispose()
+        _invoker.Dispose()
     End Sub
 End Class

@@ -300,7 +300,7 @@ Partial Public Class MainForm
     Private Sub MainForm_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
         Broadcast("QUIT|")
         listener.Stop()
-        Application.Exit()
+        Application.ExitThread()
     End Sub
     Private Sub Connect2Database()
         'Connects to the Orders database based on the Query

@@ -1,0 +1,96 @@
+Imports System.Xml.Linq
+Imports Xunit
+
+Namespace Program
+
+    ''' <summary>The waiter protocol, over TCP against the running server.</summary>
+    <Collection("Server")>
+    Public Class ProtocolTests
+        Private ReadOnly S As Server
+
+        Public Sub New(ByVal server As Server)
+            S = server
+        End Sub
+
+        Private Function Status() As String()
+            Return S.Run(Function() S.Item(Of ListBox)("lstStatus").Items.Cast(Of String)().ToArray())
+        End Function
+
+        Private Function Connected() As String()
+            Return S.Run(Function() S.Item(Of ListBox)("lstConnected").Items.Cast(Of String)().ToArray())
+        End Function
+
+        ''' <summary>An order for a table as a handheld sends it: one line a product, with its quantity and discount.</summary>
+        Public Shared Function Order(ByVal table As String, ByVal ParamArray lines As Object()()) As String
+            Return "ORDER|" & New XElement("NewDataSet", lines.Select(Function(l) New XElement("orders",
+                New XElement("tafel", table), New XElement("klant", ""), New XElement("type", l(1)), New XElement("prodname", l(2)),
+                New XElement("qty", l(3)), New XElement("unitprice", ""), New XElement("datum", ""), New XElement("notitie", ""),
+                New XElement("waiter", "Anna"), New XElement("artikelnummer", l(0)), New XElement("vatpct", ""),
+                New XElement("discount", l(4)), New XElement("item", l(2))))).ToString(SaveOptions.DisableFormatting)
+        End Function
+
+        <Fact>
+        Public Sub WaitersJoinTalkAndLeave()
+            Using anna As New Waiter, bob As New Waiter, eve As New Waiter
+                Assert.Equal("JOIN", anna.Ask("CONNECT|Anna"))
+                Assert.Equal("REFUSE", bob.Ask("CONNECT|Anna"))
+                Assert.Equal("JOIN", bob.Ask("CONNECT|Bob"))
+                Assert.Equal("CHAT|Bob" & Server.Texts.GetString("InfConnected"), anna.Receive())
+                Assert.Equal("ILLEGALSTRING", eve.Ask("CONNECT|Eve<data_end>x"))
+                Dim users As String() = bob.Ask("REQUESTUSERS|").Split("|"c)
+                Assert.Equal({"Anna", "Bob", "LISTUSERS"}, users.OrderBy(Function(u) u))
+
+                bob.Send("CHAT|Table 3 wants the bill")
+                Assert.True(Server.WaitFor(Function() Status().Contains("Bob: Table 3 wants the bill")))
+                bob.Send("DANCE|now")
+                Assert.True(Server.WaitFor(Function() Status().Contains(Server.Texts.GetString("InfUnknownMess") & "DANCE|now")))
+
+                bob.Send("DISCONNECT|")
+                Assert.Equal("CHAT|Bob" & Server.Texts.GetString("InfDisconnected"), anna.Receive())
+                Assert.Equal({"Anna"}, Connected())
+                anna.Send("DISCONNECT|")
+                Assert.True(Server.WaitFor(Function() Connected().Length = 0))
+            End Using
+        End Sub
+
+        <Fact>
+        Public Sub MenuAndCategoriesAreSent()
+            Using anna As New Waiter
+                Assert.Equal("JOIN", anna.Ask("CONNECT|Menu"))
+                Dim menu As String() = anna.Ask("REQMENU|").Split({"|"c}, 2)
+                Assert.Equal("REQMENU", menu(0))
+                Dim products As XElement() = XElement.Parse(menu(1)).Elements("products").ToArray()
+                Assert.Contains("Cola", products.Select(Function(p) p.Element("ProdName").Value))
+                Assert.Equal("REQCATEGORY|Drinks|Kitchen|", anna.Ask("REQCATEGORY|"))
+                anna.Send("DISCONNECT|")
+            End Using
+        End Sub
+
+        <Fact>
+        Public Sub OrderIsPricedFromProductsLowersStockAndIsClosed()
+            Using anna As New Waiter
+                Assert.Equal("JOIN", anna.Ask("CONNECT|Orders"))
+                Assert.Equal("ORDERACCEPTED", anna.Ask(Order("5", {1, "Drinks", "Cola", 2, 10}, {2, "Kitchen", "Soup", 1, 0}, {3, "Drinks", "Beer", 3, 0})))
+                Dim table As String() = anna.Ask("REQTABLE|5").Split({"|"c}, 2)
+                Assert.Equal("REQTABLE", table(0))
+                Dim prices As Dictionary(Of String, String) = XElement.Parse(table(1)).Elements("Orderregel").ToDictionary(Function(l) l.Element("prodname").Value, Function(l) l.Element("unitprice").Value)
+                Assert.Equal("2.25", prices("Cola"))
+                Assert.Equal("4", prices("Soup"))
+                Assert.Equal(8.0, Server.Scalar("SELECT stock FROM products WHERE Artikelnummer = 1"))
+                Assert.Equal(0.0, Server.Scalar("SELECT stock FROM products WHERE Artikelnummer = 3"))
+                Assert.Equal(False, Server.Scalar("SELECT available FROM products WHERE Artikelnummer = 3"))
+                Assert.Equal(DBNull.Value, Server.Scalar("SELECT stock FROM products WHERE Artikelnummer = 2"))
+
+                Dim pick As String = anna.Ask("IWANT2PICK|")
+                Assert.StartsWith("IWANT2PICK|", pick)
+                Assert.Contains("<prodname>Soup</prodname>", pick)
+
+                Assert.Equal("TABLECLOSED|5", anna.Ask("CLOSE|5"))
+                Assert.Equal("EMPTYTABLE|5", anna.Ask("REQTABLE|5"))
+                anna.Send("DISCONNECT|")
+            End Using
+        End Sub
+
+    End Class
+
+End Namespace

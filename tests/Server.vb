@@ -1,0 +1,131 @@
+Imports System.IO
+Imports System.Reflection
+Imports System.Threading
+Imports Mono.Data.Sqlite
+Imports Xunit
+
+Namespace Program
+
+    <CollectionDefinition("Server")>
+    Public Class ServerCollection
+        Implements ICollectionFixture(Of Server)
+    End Class
+
+    ''' <summary>
+    ''' The server as a user starts it: a fresh database in its data folder, then its Sub main (splash,
+    ''' then the main window) on a thread of its own. Its modal windows go to Answer; by default the
+    ''' splash is left to close by itself and every other window is answered No.
+    ''' </summary>
+    Public NotInheritable Class Server
+        Implements IDisposable
+
+        Public Shared ReadOnly Folder As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), "DigiWaiterServer")
+        Public Shared ReadOnly Database As String = Path.Combine(Folder, "digiwaiter.mdb")
+        Public Shared ReadOnly Texts As New Resources.ResourceManager("DigiWaiterServer.Resources", GetType(DigiWaiterServer.MainForm).Assembly)
+        Public Shared ReadOnly DefaultAnswer As Action(Of Form, String) = Sub(f, text) If f.Name <> "Splash" Then f.DialogResult = DialogResult.No
+
+        Public Property Answer As Action(Of Form, String) = DefaultAnswer
+        Public Dialogs As Dialogs
+        Public Form As Form
+        Private ReadOnly _ui As New Thread(AddressOf RunProgram) With {.IsBackground = True}
+
+        Public Sub New()
+            If Directory.Exists(Folder) Then Directory.Delete(Folder, True)
+            Directory.CreateDirectory(Folder)
+            File.Copy(Path.Combine(Application.StartupPath, "afbeeldingprog.jpg"), Path.Combine(Folder, "afbeeldingprog.jpg"))
+            Execute(File.ReadAllText(Path.Combine(Application.StartupPath, "digiwaiter.sql")))
+            Execute("INSERT INTO products VALUES (1, 'Cola', 2.5, 1, 1, 10, 0, 1, 'COLA'), (2, 'Soup', 4, 1, 2, NULL, 6, 0, 'SOUP'), (3, 'Beer', 3, 1, 1, 2, 0, 1, 'BEER');" &
+                    "INSERT INTO employee (Name) VALUES ('Anna'); INSERT INTO memotext (memotext) VALUES ('No ice');")
+            _ui.Start()
+            Assert.True(WaitFor(Function() Application.OpenForms.OfType(Of DigiWaiterServer.MainForm)().Any(Function(f) f.Visible), 60), "The main window did not open.")
+            Form = Application.OpenForms.OfType(Of DigiWaiterServer.MainForm)().First()
+            ' The window has loaded when the question about the print monitor has been answered.
+            Assert.True(WaitFor(Function() Run(Function() Item(Of Label)("lblVal1").Visible)), "The main window did not load.")
+        End Sub
+
+        Private Sub RunProgram()
+            Dialogs = New Dialogs(Sub(f, text) Answer.Invoke(f, text))
+            GetType(DigiWaiterServer.MainForm).Assembly.EntryPoint.Invoke(Nothing, Nothing)
+        End Sub
+
+        ''' <summary>Runs the work on the window's thread, answering with the given answer meanwhile.</summary>
+        Public Sub Run(ByVal work As Action, Optional ByVal answer As Action(Of Form, String) = Nothing)
+            Me.Answer = If(answer, DefaultAnswer)
+            Try
+                Form.Invoke(work)
+            Finally
+                Me.Answer = DefaultAnswer
+            End Try
+        End Sub
+
+        Public Function Run(Of T)(ByVal work As Func(Of T)) As T
+            Return DirectCast(Form.Invoke(work), T)
+        End Function
+
+        ''' <summary>The texts of the windows answered so far.</summary>
+        Public Function Messages() As List(Of String)
+            Return Run(Function() Dialogs.Messages.ToList())
+        End Function
+
+        ''' <summary>A control of the main window, or one of its components, by name.</summary>
+        Public Function Item(Of T)(ByVal name As String) As T
+            Return DirectCast(GetType(DigiWaiterServer.MainForm).GetProperty(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).GetValue(Form), T)
+        End Function
+
+        Public Sub Click(ByVal name As String, Optional ByVal answer As Action(Of Form, String) = Nothing)
+            Run(Sub()
+                    Dim target As Object = Item(Of Object)(name)
+                    If TypeOf target Is MenuItem Then DirectCast(target, MenuItem).PerformClick() Else DirectCast(target, Button).PerformClick()
+                End Sub, answer)
+        End Sub
+
+        Public Shared Function WaitFor(ByVal condition As Func(Of Boolean), Optional ByVal seconds As Integer = 30) As Boolean
+            Dim deadline As Date = Now.AddSeconds(seconds)
+            Do Until condition()
+                If Now > deadline Then Return False
+                Thread.Sleep(100)
+            Loop
+            Return True
+        End Function
+
+        Public Shared Sub Execute(ByVal sql As String)
+            Using connection As New SqliteConnection("Data Source=" & Database)
+                connection.Open()
+                Using command As New SqliteCommand(sql, connection)
+                    command.ExecuteNonQuery()
+                End Using
+            End Using
+        End Sub
+
+        Public Shared Function Scalar(ByVal sql As String) As Object
+            Using connection As New SqliteConnection("Data Source=" & Database)
+                connection.Open()
+                Using command As New SqliteCommand(sql, connection)
+                    Return command.ExecuteScalar()
+                End Using
+            End Using
+        End Function
+
+        ''' <summary>The text of the next page that lands on the PDF printer, after the given time.</summary>
+        Public Shared Function PrintedSince(ByVal since As Date) As String
+            Dim folder As String = Environment.GetEnvironmentVariable("PDF_DIR")
+            Dim page As FileInfo = Nothing
+            WaitFor(Function()
+                        page = New DirectoryInfo(folder).GetFiles("*.pdf").Where(Function(f) f.LastWriteTime >= since).OrderBy(Function(f) f.LastWriteTime).FirstOrDefault()
+                        Return page IsNot Nothing
+                    End Function, 60)
+            Assert.NotNull(page)
+            Thread.Sleep(500)
+            Dim text As New Process With {.StartInfo = New ProcessStartInfo("pdftotext", """" & page.FullName & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True}}
+            text.Start()
+            Return text.StandardOutput.ReadToEnd()
+        End Function
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            Run(Sub() Form.Close())
+            _ui.Join(30000)
+        End Sub
+
+    End Class
+
+End Namespace
