@@ -36,7 +36,9 @@ Public NotInheritable Class Dialogs
         _pending = True
         _invoker.BeginInvoke(New MethodInvoker(Sub()
                                                    _pending = False
-                                                   If Not top.IsDisposed Then _answer(top, text)
+                                                   If top.IsDisposed Then Return
+                                                   ' A window of another thread is answered on its own thread.
+                                                   If top.InvokeRequired Then top.BeginInvoke(New MethodInvoker(Sub() _answer(top, text))) Else _answer(top, text)
                                                End Sub))
     End Sub
 

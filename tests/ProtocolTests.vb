@@ -20,6 +20,12 @@ Namespace Program
             Return S.Run(Function() S.Item(Of ListBox)("lstConnected").Items.Cast(Of String)().ToArray())
         End Function
 
+        ''' <summary>Disconnects the waiter and waits until the server has let it go.</summary>
+        Private Sub Leave(ByVal waiter As Waiter, ByVal name As String)
+            waiter.Send("DISCONNECT|")
+            Assert.True(Server.WaitFor(Function() Not Connected().Contains(name)))
+        End Sub
+
         ''' <summary>An order for a table as a handheld sends it: one line a product, with its quantity and discount.</summary>
         Public Shared Function Order(ByVal table As String, ByVal ParamArray lines As Object()()) As String
             Return "ORDER|" & New XElement("NewDataSet", lines.Select(Function(l) New XElement("orders",
@@ -62,7 +68,7 @@ Namespace Program
                 Dim products As XElement() = XElement.Parse(menu(1)).Elements("products").ToArray()
                 Assert.Contains("Cola", products.Select(Function(p) p.Element("ProdName").Value))
                 Assert.Equal("REQCATEGORY|Drinks|Kitchen|", anna.Ask("REQCATEGORY|"))
-                anna.Send("DISCONNECT|")
+                Leave(anna, "Menu")
             End Using
         End Sub
 
@@ -87,7 +93,65 @@ Namespace Program
 
                 Assert.Equal("TABLECLOSED|5", anna.Ask("CLOSE|5"))
                 Assert.Equal("EMPTYTABLE|5", anna.Ask("REQTABLE|5"))
+                Leave(anna, "Orders")
+            End Using
+        End Sub
+
+        <Fact>
+        Public Sub PrintAndProceedGoToThePrinter()
+            Using anna As New Waiter
+                Assert.Equal("JOIN", anna.Ask("CONNECT|Printing"))
+                Assert.Equal("ORDERACCEPTED", anna.Ask(Order("6", {2, "Kitchen", "Soup", 1, 0})))
+                Dim since As Date = Now
+                Assert.Equal("ORDERPRINTED|6", anna.Ask("PRINT|6"))
+                Dim bill As String = Server.PrintedSince(since)
+                Assert.Contains(Server.Texts.GetString("InfPleaseRegister"), bill)
+                Assert.Contains("Soup", bill)
+                Assert.Equal("NOTHINGTOPRINT|99", anna.Ask("PRINT|99"))
+                since = Now
+                anna.Send("PROCEED|6")
+                Assert.Contains("Table: 6 proceed to next course", Server.PrintedSince(since))
+                Leave(anna, "Printing")
+            End Using
+        End Sub
+
+        <Fact>
+        Public Sub MutateRunsTheWaitersSqlOrReportsItsError()
+            Using anna As New Waiter
+                Assert.Equal("JOIN", anna.Ask("CONNECT|Mutating"))
+                Assert.Equal("ORDERACCEPTED", anna.Ask(Order("7", {1, "Drinks", "Cola", 1, 0})))
+                Assert.Equal("YOUHAVEMUTATED|", anna.Ask("IWANT2MUTATE|UPDATE orders SET notitie = 'no ice' WHERE tafel = '7'"))
+                Assert.Equal("no ice", Server.Scalar("SELECT notitie FROM orders WHERE tafel = '7'"))
+                Assert.Equal("ERRORUPDATE|", anna.Ask("IWANT2MUTATE|UPDATE nowhere SET nothing = 1"))
+                Leave(anna, "Mutating")
+            End Using
+        End Sub
+
+        <Fact>
+        Public Sub BroadcastReachesAllWaitersAndDeleteRemovesOne()
+            Using anna As New Waiter, bob As New Waiter
+                Assert.Equal("JOIN", anna.Ask("CONNECT|Anne"))
+                Assert.Equal("JOIN", bob.Ask("CONNECT|Bert"))
+                Assert.Equal("CHAT|Bert" & Server.Texts.GetString("InfConnected"), anna.Receive())
+                S.Run(Sub()
+                          S.Item(Of TabControl)("tabControl").SelectedIndex = 4
+                          S.Item(Of TextBox)("txtBroadcast").Text = "Kitchen closes at ten"
+                          S.Item(Of Button)("btnBroadcast").PerformClick()
+                      End Sub)
+                Assert.Equal("BROAD|" & Server.Texts.GetString("InfServer") & "Kitchen closes at ten", anna.Receive())
+                Assert.Equal("BROAD|" & Server.Texts.GetString("InfServer") & "Kitchen closes at ten", bob.Receive())
+
+                S.Run(Sub()
+                          S.Item(Of TabControl)("tabControl").SelectedIndex = 0
+                          Dim list As ListBox = S.Item(Of ListBox)("lstConnected")
+                          list.SelectedItem = "Bert"
+                          GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(list, {New KeyEventArgs(Keys.Delete)})
+                      End Sub, Dialogs.Reply(DialogResult.OK))
+                Assert.Equal("TRYAGAIN", bob.Receive())
+                Assert.Equal("CHAT|Bert" & Server.Texts.GetString("InfDisconnected"), anna.Receive())
+                Assert.Equal({"Anne"}, Connected())
                 anna.Send("DISCONNECT|")
+                Assert.True(Server.WaitFor(Function() Connected().Length = 0))
             End Using
         End Sub
 

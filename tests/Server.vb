@@ -121,8 +121,13 @@ Namespace Program
             Return text.StandardOutput.ReadToEnd()
         End Function
 
+        ''' <summary>Closes the main window; every waiter still connected is told to quit.</summary>
         Public Sub Dispose() Implements IDisposable.Dispose
-            Run(Sub() Form.Close())
+            Using last As New Waiter
+                Assert.Equal("JOIN", last.Ask("CONNECT|Last"))
+                Run(Sub() Form.Close())
+                Assert.Equal("QUIT|", last.Receive())
+            End Using
             _ui.Join(30000)
         End Sub
 
