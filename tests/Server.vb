@@ -79,6 +79,41 @@ Namespace Program
                 End Sub, answer)
         End Sub
 
+        ''' <summary>Opens the tab as a user does, so that the tab's own code runs even when it is open already.</summary>
+        Public Sub ShowTab(ByVal index As Integer)
+            Run(Sub()
+                    Dim tabs As TabControl = Item(Of TabControl)("tabControl")
+                    tabs.SelectedIndex = If(index = 4, 0, 4)
+                    tabs.SelectedIndex = index
+                End Sub)
+        End Sub
+
+        ''' <summary>Puts an order line in the database, as an earlier order would have.</summary>
+        Public Shared Sub AddOrderLine(ByVal table As String, ByVal type As String, ByVal product As String, Optional ByVal day As Date = Nothing, Optional ByVal closed As Integer = 0)
+            Execute(String.Format("INSERT INTO orders (tafel, type, prodname, qty, unitprice, datum, gesloten, waiter, artikelnummer, item) " &
+                                  "VALUES ('{0}', '{1}', '{2}', 2, 2.5, '{3:yyyy-MM-dd HH:mm:ss}', {4}, 'Anna', 1, '{2}')", table, type, product, If(day = Nothing, Now, day), closed))
+        End Sub
+
+        ''' <summary>Clicks a cell of a grid, as the user's mouse does.</summary>
+        Public Shared Sub ClickCell(ByVal grid As DataGrid, ByVal row As Integer, ByVal column As Integer)
+            grid.Focus()
+            Dim cell As Rectangle = grid.GetCellBounds(row, column)
+            Raise(grid, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, cell.X + cell.Width \ 2, cell.Y + cell.Height \ 2, 0))
+        End Sub
+
+        ''' <summary>Answers an input box with the text and every window with the result.</summary>
+        Public Shared Function Answering(ByVal input As String, Optional ByVal result As DialogResult = DialogResult.OK) As Action(Of Form, String)
+            Return Sub(f, text)
+                       If f.GetType() Is GetType(Form) Then f.Controls.OfType(Of TextBox)().First().Text = input
+                       f.DialogResult = result
+                   End Sub
+        End Function
+
+        ''' <summary>Raises an event of a control as the user's mouse or keyboard would.</summary>
+        Public Shared Sub Raise(ByVal target As Control, ByVal method As String, ByVal e As EventArgs)
+            target.GetType().GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, {e.GetType()}, Nothing).Invoke(target, {e})
+        End Sub
+
         Public Shared Function WaitFor(ByVal condition As Func(Of Boolean), Optional ByVal seconds As Integer = 30) As Boolean
             Dim deadline As Date = Now.AddSeconds(seconds)
             Do Until condition()

@@ -16,8 +16,8 @@ Partial Public Class MainForm
         Dim gstxtDate As DataGridTextBoxColumn
         Dim gstxtTable As DataGridTextBoxColumn
         Dim gstxtWaiter As DataGridTextBoxColumn
-        Me.dgPick.Width = Me.splitPickSub.Panel1.Width * 0.98
-        Me.dgPick.Height = Me.splitPickSub.Panel1.Height * 0.9
+        Me.dgPick.Width = Me.splitPickSub.Panel1.ClientSize.Width * 0.98
+        Me.dgPick.Height = Me.splitPickSub.Panel1.ClientSize.Height * 0.9
         Me.lstCategorie.Height = NPCategory.Height
         With dgTsPick
             .AlternatingBackColor = Color.LightSteelBlue
