@@ -109,6 +109,19 @@ Namespace Program
                    End Sub
         End Function
 
+        ''' <summary>Answers a file dialog with the file, and every other window with OK.</summary>
+        Public Shared Function ChoosingFile(ByVal file As String) As Action(Of Form, String)
+            Return Sub(f, text)
+                       Dim open As Button = f.Controls.OfType(Of Button)().FirstOrDefault(Function(b) b.Text = "Open")
+                       If open Is Nothing Then
+                           f.DialogResult = DialogResult.OK
+                       Else
+                           f.Controls.OfType(Of ComboBox)().First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso Not c.Text.Contains("*.")).Text = file
+                           open.PerformClick()
+                       End If
+                   End Sub
+        End Function
+
         ''' <summary>Raises an event of a control as the user's mouse or keyboard would.</summary>
         Public Shared Sub Raise(ByVal target As Control, ByVal method As String, ByVal e As EventArgs)
             target.GetType().GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, {e.GetType()}, Nothing).Invoke(target, {e})

@@ -122,6 +122,7 @@ Partial Public Class MainForm
             Dim MaxId As Integer
             MaxId = 0
             If e.StatementType = StatementType.Insert Then
+                If myConn.State = ConnectionState.Closed Then myConn.Open()
                 MaxId = myCmd.ExecuteScalar
                 MaxId = MaxId + 1
                 e.Row("vatid") = MaxId
