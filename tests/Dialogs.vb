@@ -2,8 +2,8 @@ Imports System.Reflection
 
 ''' <summary>
 ''' Answers the modal windows that the code under test opens, as a user would. Every 50 ms, on the
-''' thread that made it, the topmost open modal form that has no answer yet is handed to the answer
-''' with its message text; the texts are kept in Messages.
+''' thread that made it, the topmost open modal form is handed to the answer with its message text,
+''' unless its answer is running or has just run; the texts are kept in Messages.
 ''' </summary>
 Public NotInheritable Class Dialogs
     Implements IDisposable
@@ -13,6 +13,8 @@ Public NotInheritable Class Dialogs
     Private ReadOnly _timer As New Timer With {.Interval = 50}
     Private ReadOnly _invoker As New Control
     Private _pending As Boolean
+    Private ReadOnly _answering As New HashSet(Of Form)
+    Private ReadOnly _answered As New Dictionary(Of Form, Date)
 
     Public Sub New(ByVal answer As Action(Of Form, String))
         _answer = answer
@@ -28,9 +30,10 @@ Public NotInheritable Class Dialogs
 
     Private Sub Tick(ByVal sender As Object, ByVal e As EventArgs)
         Dim top As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Modal AndAlso f.Visible AndAlso Not f.IsDisposed)
-        If _pending OrElse top Is Nothing OrElse top.DialogResult <> DialogResult.None Then Return
+        ' A window just answered is given the time to close.
+        If _pending OrElse top Is Nothing OrElse _answering.Contains(top) OrElse (_answered.ContainsKey(top) AndAlso Now < _answered(top).AddMilliseconds(500)) Then Return
         Dim text As String = TextOf(top)
-        Messages.Add(text)
+        Messages.Add(text) : Console.WriteLine("ANSWER " & top.GetType().Name & " " & top.Name & " : " & text)
         ' The answer runs from the message loop, so a window that it opens in turn is answered by a
         ' later tick.
         _pending = True
@@ -38,7 +41,18 @@ Public NotInheritable Class Dialogs
                                                    _pending = False
                                                    If top.IsDisposed Then Return
                                                    ' A window of another thread is answered on its own thread.
-                                                   If top.InvokeRequired Then top.BeginInvoke(New MethodInvoker(Sub() _answer(top, text))) Else _answer(top, text)
+                                                   If top.InvokeRequired Then
+                                                       top.BeginInvoke(New MethodInvoker(Sub() _answer(top, text)))
+                                                       Return
+                                                   End If
+                                                   ' While its answer runs, a window is not answered again.
+                                                   _answering.Add(top)
+                                                   Try
+                                                       _answer(top, text)
+                                                   Finally
+                                                       _answering.Remove(top)
+                                                       _answered(top) = Now
+                                                   End Try
                                                End Sub))
     End Sub
 

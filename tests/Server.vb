@@ -111,12 +111,19 @@ Namespace Program
 
         ''' <summary>Answers a file dialog with the file, and every other window with OK.</summary>
         Public Shared Function ChoosingFile(ByVal file As String) As Action(Of Form, String)
+            Dim opened As Date = Date.MaxValue
             Return Sub(f, text)
                        Dim open As Button = f.Controls.OfType(Of Button)().FirstOrDefault(Function(b) b.Text = "Open")
                        If open Is Nothing Then
                            f.DialogResult = DialogResult.OK
-                       Else
-                           f.Controls.OfType(Of ComboBox)().First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso Not c.Text.Contains("*.")).Text = file
+                       ElseIf opened = Date.MaxValue Then
+                           ' A user looks at the files first: Mono's dialog is still drawing their pictures.
+                           opened = Now.AddSeconds(1)
+                       ElseIf Now >= opened Then
+                           opened = Date.MaxValue
+                           ' The file name box is the one beside the "File name:" label.
+                           Dim label As Label = f.Controls.OfType(Of Label)().First(Function(l) l.Text = "File name:")
+                           f.Controls.OfType(Of ComboBox)().OrderBy(Function(c) Math.Abs(c.Top - label.Top)).First().Text = file
                            open.PerformClick()
                        End If
                    End Sub

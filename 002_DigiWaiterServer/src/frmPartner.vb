@@ -94,34 +94,34 @@ Public Class frmPartner
             'Prüft ob es sich um eine Bitmap handelt und speichert es als Bitmap
             Select Case picPartner.Tag.ToString.ToUpper()
                 Case ".BMP"
-                    picPartner.Image.Save(startPfad & "\partner" & picPartner.Tag, System.Drawing.Imaging.ImageFormat.Bmp)
+                    picPartner.Image.Save(IO.Path.Combine(startPfad, "partner" & picPartner.Tag), System.Drawing.Imaging.ImageFormat.Bmp)
 
                     'Prüft ob es sich um eine JPEG-Datei handelt und speichert es als solche
                 Case ".JPG"
-                    picPartner.Image.Save(startPfad & "\partner" & picPartner.Tag, System.Drawing.Imaging.ImageFormat.Jpeg)
+                    picPartner.Image.Save(IO.Path.Combine(startPfad, "partner" & picPartner.Tag), System.Drawing.Imaging.ImageFormat.Jpeg)
 
                     'Prüft ob es sich um eine WMF-Datei handelt und speichert es als Png
                     'Wegen der hohen Farbentiefe. Liegt auch an der Ausgabe auf WinCE
                 Case ".WMF"
                     ' The file keeps its ".wmf" name but holds PNG data.
-                    picPartner.Image.Save(startPfad & "\partner" & picPartner.Tag, System.Drawing.Imaging.ImageFormat.Png)
+                    picPartner.Image.Save(IO.Path.Combine(startPfad, "partner" & picPartner.Tag), System.Drawing.Imaging.ImageFormat.Png)
 
                     'Prüft ob es sich um eine GIF-Datei handelt und speichert es als solche
                 Case ".GIF"
-                    picPartner.Image.Save(startPfad & "\partner" & picPartner.Tag, System.Drawing.Imaging.ImageFormat.Gif)
+                    picPartner.Image.Save(IO.Path.Combine(startPfad, "partner" & picPartner.Tag), System.Drawing.Imaging.ImageFormat.Gif)
 
                     'Prüft ob es sich um eine PNG-Datei handelt und speichert es als solche
                 Case ".PNG"
-                    picPartner.Image.Save(startPfad & "\partner" & picPartner.Tag, System.Drawing.Imaging.ImageFormat.Png)
+                    picPartner.Image.Save(IO.Path.Combine(startPfad, "partner" & picPartner.Tag), System.Drawing.Imaging.ImageFormat.Png)
 
                 Case ".TIF"
-                    picPartner.Image.Save(startPfad & "\partner" & picPartner.Tag, System.Drawing.Imaging.ImageFormat.Tiff)
+                    picPartner.Image.Save(IO.Path.Combine(startPfad, "partner" & picPartner.Tag), System.Drawing.Imaging.ImageFormat.Tiff)
 
                 Case ".EMF"
-                    picPartner.Image.Save(startPfad & "\partner" & picPartner.Tag, System.Drawing.Imaging.ImageFormat.Emf)
+                    picPartner.Image.Save(IO.Path.Combine(startPfad, "partner" & picPartner.Tag), System.Drawing.Imaging.ImageFormat.Emf)
 
                 Case ".ICO"
-                    picPartner.Image.Save(startPfad & "\partner" & picPartner.Tag, System.Drawing.Imaging.ImageFormat.Icon)
+                    picPartner.Image.Save(IO.Path.Combine(startPfad, "partner" & picPartner.Tag), System.Drawing.Imaging.ImageFormat.Icon)
 
             End Select
             ' Only the file name is stored, and Load puts Application.StartupPath in front of it.

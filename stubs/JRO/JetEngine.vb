@@ -22,9 +22,10 @@ Public Class JetEngine
         End Using
     End Sub
 
+    ''' <summary>The file named by Data Source, with the code's backslashes as this system's separators.</summary>
     Private Shared Function DataSource(ByVal connectionString As String) As String
         Dim builder As New DbConnectionStringBuilder With {.ConnectionString = connectionString}
-        Return CStr(builder("Data Source"))
+        Return CStr(builder("Data Source")).Replace("\"c, IO.Path.DirectorySeparatorChar)
     End Function
 
 End Class

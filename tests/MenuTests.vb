@@ -1,0 +1,150 @@
+Imports System.IO
+Imports Xunit
+
+Namespace Program
+
+    ''' <summary>The jobs of the main window's menus.</summary>
+    <Collection("Server")>
+    Public Class MenuTests
+        Private ReadOnly S As Server
+        Private Shared ReadOnly Logo As String = Path.Combine(Application.StartupPath, "afbeeldingprog.jpg")
+
+        Public Sub New(ByVal server As Server)
+            S = server
+        End Sub
+
+        <Fact>
+        Public Sub PrintMonitorPrintsPickListsAndMarksTheLinesPrinted()
+            Server.Execute("UPDATE orders SET printed = 1")
+            Server.Execute("UPDATE categories SET printer = 'PDF' WHERE categoryname = 'Kitchen'")
+            Server.AddOrderLine("24", "Kitchen", "Goulash")
+            S.ShowTab(0)
+            Dim since As Date = Now
+            S.Run(Sub()
+                      S.Item(Of Timer)("tmrPrinter").Interval = 500
+                      S.Item(Of MenuItem)("mnuStartPrintMon").PerformClick()
+                  End Sub, Dialogs.Reply(DialogResult.OK))
+            Assert.Equal(Server.Texts.GetString("InfPrintmonEnabled"), S.Messages().Last())
+            Assert.Contains("Goulash", Server.PrintedSince(since))
+            Assert.True(Server.WaitFor(Function() Convert.ToBoolean(Server.Scalar("SELECT printed FROM orders WHERE prodname = 'Goulash'"))))
+            S.Run(Sub() S.Item(Of MenuItem)("mnuStartPrintMon").PerformClick(), Dialogs.Reply(DialogResult.OK))
+            Assert.Equal(Server.Texts.GetString("InfPrintmonDisabled"), S.Messages().Last())
+            Assert.False(S.Run(Function() S.Item(Of Timer)("tmrPrinter").Enabled))
+        End Sub
+
+        ''' <summary>Opens the options dialog and hands it to the work, which saves or cancels it.</summary>
+        Private Sub WithOptions(ByVal work As Action(Of Form))
+            Dim choose As Action(Of Form, String) = Server.ChoosingFile(Logo)
+            S.Run(Sub() S.Item(Of MenuItem)("mnuOpties").PerformClick(), Sub(f, text) If f.Name = "OptionsForm" Then work(f) Else choose(f, text))
+        End Sub
+
+        <Fact>
+        Public Sub OptionsLoadAndSaveCompanyInvoiceTextPictureAndCompletePick()
+            Dim loaded As String = Nothing
+            WithOptions(Sub(f)
+                            loaded = Dialogs.Find(Of TextBox)(f, "txtBedrijfsnaam").Text & "|" & Dialogs.Find(Of TextBox)(f, "txtPortNum").Text & "|" & Dialogs.Find(Of ComboBox)(f, "cmbInvTemplate").Text
+                            Dialogs.Find(Of TextBox)(f, "txtBedrijfsnaam").Text = "Chez Test"
+                            Dialogs.Find(Of TextBox)(f, "txtInvoicetext").Text = "Merci"
+                            Dialogs.Find(Of Button)(f, "btnZoekAfbProg").PerformClick()
+                            Dialogs.Find(Of CheckBox)(f, "chkComplMandatory").Checked = True
+                            Dialogs.Find(Of Button)(f, "btnSave").PerformClick()
+                        End Sub)
+            Try
+                Assert.Equal("My Restaurant|10200|invoiceA4.rpt", loaded)
+                Assert.Equal("Chez Test", S.Run(Function() S.Item(Of Label)("lblCompanyName").Text))
+                Assert.NotNull(S.Run(Function() S.Item(Of PictureBox)("picCompany").Image))
+                Assert.Equal("Merci", Server.Scalar("SELECT factuurtekst FROM generalsettings"))
+                Assert.Equal(New FileInfo(Logo).Length + 1, DirectCast(Server.Scalar("SELECT afbeeldingprog FROM generalsettings"), Byte()).Length)
+                ' With the pick list to be complete, a table whose lines are not ready is not billed.
+                Server.AddOrderLine("25", "Kitchen", "Stew")
+                Using waiter As New Waiter
+                    Assert.Equal("JOIN", waiter.Ask("CONNECT|Complete"))
+                    Assert.Equal("TABLEINCOMPLETE|25", waiter.Ask("PRINT|25"))
+                    waiter.Send("DISCONNECT|")
+                    Assert.True(Server.WaitFor(Function() Not S.Run(Function() S.Item(Of ListBox)("lstConnected").Items.Contains("Complete"))))
+                End Using
+            Finally
+                WithOptions(Sub(f)
+                                Dialogs.Find(Of CheckBox)(f, "chkComplMandatory").Checked = False
+                                Dialogs.Find(Of Button)(f, "btnSave").PerformClick()
+                            End Sub)
+            End Try
+        End Sub
+
+        <Fact>
+        Public Sub PartnerBrandingNeedsItsPasswordAndShowsThePartnerLogo()
+            Dim partnerLogo As String = Path.Combine(Application.StartupPath, "partner.jpg")
+            Dim tries As New Queue(Of String)({"wrong", "turnover"})
+            Try
+                For Each attempt As Integer In {1, 2}
+                    WithOptions(Sub(f)
+                                    Dim partner As Action(Of Form, String) = S.Answer
+                                    S.Answer = Sub(p, text)
+                                                   If p.Name <> "frmPartner" Then
+                                                       partner(p, text)
+                                                   ElseIf Not Dialogs.Find(Of Button)(p, "btnSave").Visible Then
+                                                       Dialogs.Enter(p, "txtPassword", tries.Dequeue(), "btnLogin")
+                                                   Else
+                                                       Dialogs.Find(Of TextBox)(p, "txtWebAddress").Text = "www.partner.example"
+                                                       Dialogs.Find(Of Button)(p, "btnOpenPartnerLogo").PerformClick()
+                                                       Dialogs.Find(Of Button)(p, "btnSave").PerformClick()
+                                                       p.DialogResult = DialogResult.OK
+                                                   End If
+                                               End Sub
+                                    Server.Raise(f, "OnKeyUp", New KeyEventArgs(Keys.Alt Or Keys.P))
+                                    f.DialogResult = DialogResult.Cancel
+                                End Sub)
+                    Assert.Equal(attempt = 2, File.Exists(partnerLogo))
+                Next
+                Assert.NotNull(S.Run(Function() S.Item(Of PictureBox)("picPartner").Image))
+            Finally
+                File.Delete(partnerLogo)
+            End Try
+        End Sub
+
+        <Fact>
+        Public Sub MaintenanceCompactsTheDatabaseAndDeletesTheOrdersOfTheChosenDates()
+            Dim day As Date = Today.AddDays(-10)
+            Server.AddOrderLine("26", "Drinks", "Ancient ale", day)
+            Server.AddOrderLine("26", "Drinks", "Fresh ale")
+            S.Run(Sub() S.Item(Of MenuItem)("mnuDBMan").PerformClick(),
+                  Sub(f, text)
+                      If f.Name <> "dbMaintenance" Then
+                          f.DialogResult = DialogResult.OK
+                          Return
+                      End If
+                      Dialogs.Find(Of Button)(f, "btnCompAndRepair").PerformClick()
+                      Dialogs.Find(Of MonthCalendar)(f, "MonthCalendar1").SetSelectionRange(day, day)
+                      Dialogs.Find(Of Button)(f, "btnDelete").PerformClick()
+                      f.DialogResult = DialogResult.Cancel
+                  End Sub)
+            Assert.Contains("Database rebuild!", S.Messages())
+            Assert.Contains("Records deleted!", S.Messages())
+            Assert.False(File.Exists(Path.Combine(Server.Folder, "digiwaiter2.mdb")))
+            Assert.Equal(0L, Server.Scalar("SELECT count(*) FROM orders WHERE prodname = 'Ancient ale'"))
+            Assert.Equal(1L, Server.Scalar("SELECT count(*) FROM orders WHERE prodname = 'Fresh ale'"))
+        End Sub
+
+        <Fact>
+        Public Sub StatisticsNeedThePasswordAndReportTheChosenDates()
+            Server.AddOrderLine("27", "Kitchen", "Counted soup")
+            S.Run(Sub() S.Item(Of MenuItem)("mnuStats").PerformClick(), Sub(f, text) If f.Name = "frmLogin" Then Dialogs.Enter(f, "txtKey", "digiwaiter", "btnLogin") Else f.DialogResult = DialogResult.OK)
+            Dim report As String = S.Run(Function()
+                                             Dim reports As Form = Application.OpenForms.Cast(Of Form)().First(Function(f) f.Name = "frmReports")
+                                             Dialogs.Find(Of MonthCalendar)(reports, "MonthCalendar1").SetSelectionRange(Today, Today)
+                                             Dialogs.Find(Of Button)(reports, "btnPrint").PerformClick()
+                                             Dim text As String = Dialogs.Find(Of Control)(reports, "crvwReports").Controls(0).Text
+                                             reports.Close()
+                                             Return text
+                                         End Function)
+            Assert.Contains("Stats.rpt", report)
+            Assert.Contains("FromDate: " & Today.ToString(), report)
+            Assert.Contains("Counted soup", report)
+
+            S.Run(Sub() S.Item(Of MenuItem)("mnuStats").PerformClick(), Sub(f, text) If f.Name = "frmLogin" Then Dialogs.Enter(f, "txtKey", "wrong", "btnLogin") Else f.DialogResult = DialogResult.OK)
+            Assert.Equal(Server.Texts.GetString("InfNoAccess2Module"), S.Messages().Last())
+        End Sub
+
+    End Class
+
+End Namespace
