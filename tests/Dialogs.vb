@@ -33,7 +33,7 @@ Public NotInheritable Class Dialogs
         ' A window just answered is given the time to close.
         If _pending OrElse top Is Nothing OrElse _answering.Contains(top) OrElse (_answered.ContainsKey(top) AndAlso Now < _answered(top).AddMilliseconds(500)) Then Return
         Dim text As String = TextOf(top)
-        Messages.Add(text) : Console.WriteLine("ANSWER " & top.GetType().Name & " " & top.Name & " : " & text)
+        Messages.Add(text)
         ' The answer runs from the message loop, so a window that it opens in turn is answered by a
         ' later tick.
         _pending = True

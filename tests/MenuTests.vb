@@ -40,9 +40,11 @@ Namespace Program
 
         <Fact>
         Public Sub OptionsLoadAndSaveCompanyInvoiceTextPictureAndCompletePick()
-            Dim loaded As String = Nothing
+            Dim loaded As String = Nothing, name As String = Nothing, invoice As String = Nothing
             WithOptions(Sub(f)
-                            loaded = Dialogs.Find(Of TextBox)(f, "txtBedrijfsnaam").Text & "|" & Dialogs.Find(Of TextBox)(f, "txtPortNum").Text & "|" & Dialogs.Find(Of ComboBox)(f, "cmbInvTemplate").Text
+                            name = Dialogs.Find(Of TextBox)(f, "txtBedrijfsnaam").Text
+                            invoice = Dialogs.Find(Of TextBox)(f, "txtInvoicetext").Text
+                            loaded = name & "|" & Dialogs.Find(Of TextBox)(f, "txtPortNum").Text & "|" & Dialogs.Find(Of ComboBox)(f, "cmbInvTemplate").Text
                             Dialogs.Find(Of TextBox)(f, "txtBedrijfsnaam").Text = "Chez Test"
                             Dialogs.Find(Of TextBox)(f, "txtInvoicetext").Text = "Merci"
                             Dialogs.Find(Of Button)(f, "btnZoekAfbProg").PerformClick()
@@ -65,6 +67,8 @@ Namespace Program
                 End Using
             Finally
                 WithOptions(Sub(f)
+                                Dialogs.Find(Of TextBox)(f, "txtBedrijfsnaam").Text = name
+                                Dialogs.Find(Of TextBox)(f, "txtInvoicetext").Text = invoice
                                 Dialogs.Find(Of CheckBox)(f, "chkComplMandatory").Checked = False
                                 Dialogs.Find(Of Button)(f, "btnSave").PerformClick()
                             End Sub)
@@ -143,6 +147,27 @@ Namespace Program
 
             S.Run(Sub() S.Item(Of MenuItem)("mnuStats").PerformClick(), Sub(f, text) If f.Name = "frmLogin" Then Dialogs.Enter(f, "txtKey", "wrong", "btnLogin") Else f.DialogResult = DialogResult.OK)
             Assert.Equal(Server.Texts.GetString("InfNoAccess2Module"), S.Messages().Last())
+        End Sub
+
+        <Fact>
+        Public Sub AboutAndDisclaimerShowTheDisclaimerAndFullVersionSaysNotRegistered()
+            For Each menu As String In {"mnuAbout", "mnuDisclaimer"}
+                Dim text As String = Nothing
+                S.Run(Sub() S.Item(Of MenuItem)(menu).PerformClick(),
+                      Sub(f, title)
+                          text = Dialogs.Find(Of Label)(f, "Label1").Text
+                          f.DialogResult = DialogResult.OK
+                      End Sub)
+                Assert.Contains("No other warranties", text)
+            Next
+            Dim registration As String = S.Run(Function()
+                                                   S.Item(Of MenuItem)("mnuFV").PerformClick()
+                                                   Dim form As Form = Application.OpenForms.OfType(Of SQLTools.frmScheduler)().Single()
+                                                   Dim text As String = form.Controls(0).Text
+                                                   form.Close()
+                                                   Return text
+                                               End Function)
+            Assert.Contains("not registered", registration)
         End Sub
 
     End Class

@@ -49,7 +49,6 @@ Namespace Program
             ' Tick ready on the lemonade line, then save.
             S.Run(Sub()
                       Server.ClickCell(S.Item(Of DataGrid)("dgOrder"), Array.IndexOf(Tables(), "20/Lemonade"), 7)
-                      S.Item(Of Button)("btnUpdateOrder").Focus()
                       S.Item(Of Button)("btnUpdateOrder").PerformClick()
                   End Sub, Dialogs.Reply(DialogResult.OK))
             Assert.Equal(True, Server.Scalar("SELECT gereed FROM orders WHERE prodname = 'Lemonade'"))
@@ -131,8 +130,10 @@ Namespace Program
                       Dim grid As DataGrid = S.Item(Of DataGrid)("dgPick")
                       Dim lines As DataTable = DirectCast(grid.DataSource, DataTable)
                       Assert.True(lines.Rows.Cast(Of DataRow)().All(Function(r) CStr(r("type")) = "Kitchen"))
-                      Server.ClickCell(grid, lines.Rows.Cast(Of DataRow)().ToList().FindIndex(Function(r) CStr(r("prodname")) = "Risotto"), 0)
-                      S.Item(Of Button)("btnRefresh").Focus()
+                      ' The line is chosen first, then its box is ticked.
+                      Dim risotto As Integer = lines.Rows.Cast(Of DataRow)().ToList().FindIndex(Function(r) CStr(r("prodname")) = "Risotto")
+                      grid.CurrentCell = New DataGridCell(risotto, 1)
+                      Server.ClickCell(grid, risotto, 0)
                       S.Item(Of Button)("btnRefresh").PerformClick()
                       Assert.DoesNotContain("Risotto", lines.Rows.Cast(Of DataRow)().Select(Function(r) CStr(r("prodname"))))
                   End Sub)

@@ -32,7 +32,9 @@ Namespace Program
         Public Sub New()
             If Directory.Exists(Folder) Then Directory.Delete(Folder, True)
             Directory.CreateDirectory(Folder)
-            File.Copy(Path.Combine(Application.StartupPath, "afbeeldingprog.jpg"), Path.Combine(Folder, "afbeeldingprog.jpg"))
+            For Each installed As String In {"afbeeldingprog.jpg", "LiveUpdater.exe"}
+                File.Copy(Path.Combine(Application.StartupPath, installed), Path.Combine(Folder, installed))
+            Next
             Execute(File.ReadAllText(Path.Combine(Application.StartupPath, "digiwaiter.sql")))
             Execute("INSERT INTO products VALUES (1, 'Cola', 2.5, 1, 1, 10, 0, 1, 'COLA'), (2, 'Soup', 4, 1, 2, NULL, 6, 0, 'SOUP'), (3, 'Beer', 3, 1, 1, 2, 0, 1, 'BEER');" &
                     "INSERT INTO employee (Name) VALUES ('Anna'); INSERT INTO memotext (memotext) VALUES ('No ice');")
@@ -176,14 +178,27 @@ Namespace Program
             Return text.StandardOutput.ReadToEnd()
         End Function
 
-        ''' <summary>Closes the main window; every waiter still connected is told to quit.</summary>
+        ''' <summary>
+        ''' Ends the server with its web update: the program closes, every waiter still connected is
+        ''' told to quit, and the update program starts.
+        ''' </summary>
         Public Sub Dispose() Implements IDisposable.Dispose
             Using last As New Waiter
                 Assert.Equal("JOIN", last.Ask("CONNECT|Last"))
-                Run(Sub() Form.Close())
+                Click("mnuWebUpdate", Dialogs.Reply(DialogResult.OK))
                 Assert.Equal("QUIT|", last.Receive())
             End Using
-            _ui.Join(30000)
+            Assert.True(_ui.Join(30000))
+            ' The dialogs that the program leaves to the garbage collector are finalized while the
+            ' window system still runs.
+            GC.Collect()
+            GC.WaitForPendingFinalizers()
+            Dim updater As String = Nothing
+            Assert.True(WaitFor(Function()
+                                    updater = Directory.GetDirectories("/proc").FirstOrDefault(Function(d) File.Exists(d & "/cmdline") AndAlso File.ReadAllText(d & "/cmdline").Contains("LiveUpdater.exe"))
+                                    Return updater IsNot Nothing
+                                End Function), "The update program did not start.")
+            Process.GetProcessById(CInt(Path.GetFileName(updater))).Kill()
         End Sub
 
     End Class

@@ -93,9 +93,8 @@ Namespace Program
                       images.Focus()
                       images.SelectedIndex = 3
                       Server.Raise(images, "OnSelectionChangeCommitted", EventArgs.Empty)
-                      ' A click on the button takes the focus from the box first, then from the grid.
+                      ' A click on the button takes the focus from the box.
                       Server.Raise(images, "OnLostFocus", EventArgs.Empty)
-                      S.Item(Of Button)("btnSaveCategory").Focus()
                       S.Item(Of Button)("btnSaveCategory").PerformClick()
                   End Sub, Dialogs.Reply(DialogResult.OK))
             Assert.Equal(3L, Convert.ToInt64(Server.Scalar("SELECT ImageIndex FROM categories WHERE CategoryID = 2")))

@@ -706,6 +706,19 @@ Namespace Global.System.Data.OleDb
             End Set
         End Property
 
+        ''' <summary>
+        ''' Saves the changes of the table. A value that a grid puts in a row stays proposed in Mono's
+        ''' DataRowView until the row's edit ends, where .NET stores it at once: those edits end first.
+        ''' </summary>
+        Public Overloads Function Update(ByVal dataSet As DataSet, ByVal srcTable As String) As Integer
+            If dataSet.Tables.Contains(srcTable) Then
+                For Each row As DataRow In dataSet.Tables(srcTable).Rows
+                    If row.HasVersion(DataRowVersion.Proposed) Then row.EndEdit()
+                Next
+            End If
+            Return MyBase.Update(dataSet, srcTable)
+        End Function
+
         Protected Overrides Function CreateRowUpdatingEvent(ByVal dataRow As DataRow, ByVal command As IDbCommand, ByVal statementType As StatementType, ByVal tableMapping As DataTableMapping) As RowUpdatingEventArgs
             Return New OleDbRowUpdatingEventArgs(dataRow, command, statementType, tableMapping)
         End Function
