@@ -9,7 +9,7 @@ export MONO_IOMAP=all
 
 install_missing() {
     local missing="" p sudo=""
-    for p in mono-complete libgdiplus xvfb xauth cups printer-driver-cups-pdf sqlite3 poppler-utils; do
+    for p in mono-complete libgdiplus xvfb xauth cups printer-driver-cups-pdf sqlite3 poppler-utils "$@"; do
         dpkg -s "$p" >/dev/null 2>&1 || missing="$missing $p"
     done
     [ -z "$missing" ] && return
@@ -32,7 +32,8 @@ on_display() {
     if [ -n "${DISPLAY:-}" ]; then "$@"; else xvfb-run -a -s "-screen 0 1280x1024x24" "$@"; fi
 }
 
-install_missing
+# The help viewer is for the server's start only.
+if [ "${1:-test}" = start ]; then install_missing xchm; else install_missing; fi
 setup_printer
 case "${1:-test}" in
 test)
@@ -62,7 +63,7 @@ start)
     [ -f "$data/afbeeldingprog.jpg" ] || cp 002_DigiWaiterServer/src/afbeeldingprog.jpg "$data/"
     cp stubs/LiveUpdater/bin/Debug/LiveUpdater.exe "$data/"
     cd 002_DigiWaiterServer/src/bin/Debug
-    on_display mono DigiWaiterServer.exe
+    MONO_HELP_VIEWER=xchm on_display mono DigiWaiterServer.exe
     ;;
 *)
     echo "usage: $0 test|start" >&2

@@ -170,6 +170,20 @@ Namespace Program
             Assert.Contains("not registered", registration)
         End Sub
 
+        <Fact>
+        Public Sub HelpOpensTheHelpFileInTheHelpViewer()
+            ' The help viewer here only notes the file that it is given.
+            Dim viewer As String = Path.Combine(Server.Folder, "viewer.sh"), shown As String = viewer & ".txt"
+            File.WriteAllText(viewer, "#!/bin/sh" & vbLf & "echo ""$@"" > """ & shown & """" & vbLf)
+            Process.Start("chmod", "+x """ & viewer & """").WaitForExit()
+            Environment.SetEnvironmentVariable("MONO_HELP_VIEWER", viewer)
+            S.Click("mnuHelp")
+            Assert.True(Server.WaitFor(Function() File.Exists(shown)))
+            Dim helpFile As String = Path.GetFullPath(File.ReadAllText(shown).Trim().Trim(""""c))
+            Assert.Equal(Path.Combine(Environment.CurrentDirectory, "DWS_help.chm"), helpFile)
+            Assert.True(File.Exists(helpFile))
+        End Sub
+
     End Class
 
 End Namespace
