@@ -44,7 +44,14 @@ test)
     passed=0 failed=0
     for part in "-nonamespace Tests.Program" "-namespace Tests.Program"; do
         home=$(mktemp -d) out=$(mktemp)
-        HOME="$home" on_display timeout 1200 mono tests/bin/Debug/xunit.console.exe tests/bin/Debug/Tests.dll -noshadow $part 2>&1 | tee "$out" || true
+        # Mono may still be finalizing windows after the runner's summary: the run ends there.
+        HOME="$home" setsid bash -c "$(declare -f on_display); on_display timeout 1200 mono tests/bin/Debug/xunit.console.exe tests/bin/Debug/Tests.dll -noshadow $part" > "$out" 2>&1 &
+        pid=$!
+        while kill -0 $pid 2>/dev/null && ! grep -q 'TEST EXECUTION SUMMARY' "$out"; do sleep 1; done
+        sleep 3
+        kill -- -$pid 2>/dev/null || true
+        wait $pid 2>/dev/null || true
+        cat "$out"
         summary=$(grep -o 'Total: [0-9]*, Errors: [0-9]*, Failed: [0-9]*, Skipped: [0-9]*' "$out" | tail -n 1)
         rm -rf "$home" "$out"
         if [ -z "$summary" ]; then failed=$((failed + 1)); continue; fi

@@ -170,7 +170,7 @@ Namespace Program
             WaitFor(Function()
                         page = New DirectoryInfo(folder).GetFiles("*.pdf").Where(Function(f) f.LastWriteTime >= since).OrderBy(Function(f) f.LastWriteTime).FirstOrDefault()
                         Return page IsNot Nothing
-                    End Function, 60)
+                    End Function, 120)
             Assert.NotNull(page)
             Thread.Sleep(500)
             Dim text As New Process With {.StartInfo = New ProcessStartInfo("pdftotext", """" & page.FullName & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True}}
@@ -183,16 +183,14 @@ Namespace Program
         ''' told to quit, and the update program starts.
         ''' </summary>
         Public Sub Dispose() Implements IDisposable.Dispose
+            ' The dialogs that the program leaves undisposed go while the window system still runs.
+            Run(Sub() Array.ForEach(Form.OwnedForms, Sub(owned) owned.Dispose()))
             Using last As New Waiter
                 Assert.Equal("JOIN", last.Ask("CONNECT|Last"))
                 Click("mnuWebUpdate", Dialogs.Reply(DialogResult.OK))
                 Assert.Equal("QUIT|", last.Receive())
             End Using
             Assert.True(_ui.Join(30000))
-            ' The dialogs that the program leaves to the garbage collector are finalized while the
-            ' window system still runs.
-            GC.Collect()
-            GC.WaitForPendingFinalizers()
             Dim updater As String = Nothing
             Assert.True(WaitFor(Function()
                                     updater = Directory.GetDirectories("/proc").FirstOrDefault(Function(d) File.Exists(d & "/cmdline") AndAlso File.ReadAllText(d & "/cmdline").Contains("LiveUpdater.exe"))

@@ -474,7 +474,7 @@ Partial Public Class MainForm
                 If UpdateOrderFromClientSQL(tokens(1)) Then
                     ReplyToSender("YOUHAVEMUTATED" & "|" & MenString, sender)
                     DisplayText(My.Resources.InfClient & sender.Name & My.Resources.InfChangedOrder)
-                    Connect2Database()
+                    Me.Invoke(New DelegateHelper(AddressOf Connect2Database))
                 Else
                     ReplyToSender("ERRORUPDATE" & "|", sender)
                 End If

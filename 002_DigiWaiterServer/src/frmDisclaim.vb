@@ -50,7 +50,6 @@ Public Class frmDisclaim
 
 
     Private Sub frmAbout_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Disposed
-        Me.Dispose(True)
         GC.SuppressFinalize(Me)
     End Sub
 
