@@ -62,8 +62,7 @@ Namespace Program
                 Using waiter As New Waiter
                     Assert.Equal("JOIN", waiter.Ask("CONNECT|Complete"))
                     Assert.Equal("TABLEINCOMPLETE|25", waiter.Ask("PRINT|25"))
-                    waiter.Send("DISCONNECT|")
-                    Assert.True(Server.WaitFor(Function() Not S.Run(Function() S.Item(Of ListBox)("lstConnected").Items.Contains("Complete"))))
+                    S.Leave(waiter, "Complete")
                 End Using
             Finally
                 WithOptions(Sub(f)

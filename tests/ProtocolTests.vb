@@ -16,16 +16,6 @@ Namespace Program
             Return S.Run(Function() S.Item(Of ListBox)("lstStatus").Items.Cast(Of String)().ToArray())
         End Function
 
-        Private Function Connected() As String()
-            Return S.Run(Function() S.Item(Of ListBox)("lstConnected").Items.Cast(Of String)().ToArray())
-        End Function
-
-        ''' <summary>Disconnects the waiter and waits until the server has let it go.</summary>
-        Private Sub Leave(ByVal waiter As Waiter, ByVal name As String)
-            waiter.Send("DISCONNECT|")
-            Assert.True(Server.WaitFor(Function() Not Connected().Contains(name)))
-        End Sub
-
         ''' <summary>An order for a table as a handheld sends it: one line a product, with its quantity and discount.</summary>
         Public Shared Function Order(ByVal table As String, ByVal ParamArray lines As Object()()) As String
             Return "ORDER|" & New XElement("NewDataSet", lines.Select(Function(l) New XElement("orders",
@@ -53,9 +43,9 @@ Namespace Program
 
                 bob.Send("DISCONNECT|")
                 Assert.Equal("CHAT|Bob" & Server.Texts.GetString("InfDisconnected"), anna.Receive())
-                Assert.Equal({"Anna"}, Connected())
+                Assert.Equal({"Anna"}, S.Connected())
                 anna.Send("DISCONNECT|")
-                Assert.True(Server.WaitFor(Function() Connected().Length = 0))
+                Assert.True(Server.WaitFor(Function() S.Connected().Length = 0))
             End Using
         End Sub
 
@@ -68,7 +58,7 @@ Namespace Program
                 Dim products As XElement() = XElement.Parse(menu(1)).Elements("products").ToArray()
                 Assert.Contains("Cola", products.Select(Function(p) p.Element("ProdName").Value))
                 Assert.Equal("REQCATEGORY|Drinks|Kitchen|", anna.Ask("REQCATEGORY|"))
-                Leave(anna, "Menu")
+                S.Leave(anna, "Menu")
             End Using
         End Sub
 
@@ -93,7 +83,7 @@ Namespace Program
 
                 Assert.Equal("TABLECLOSED|5", anna.Ask("CLOSE|5"))
                 Assert.Equal("EMPTYTABLE|5", anna.Ask("REQTABLE|5"))
-                Leave(anna, "Orders")
+                S.Leave(anna, "Orders")
             End Using
         End Sub
 
@@ -111,7 +101,7 @@ Namespace Program
                 since = Now
                 anna.Send("PROCEED|6")
                 Assert.Contains("Table: 6 proceed to next course", Server.PrintedSince(since))
-                Leave(anna, "Printing")
+                S.Leave(anna, "Printing")
             End Using
         End Sub
 
@@ -123,7 +113,7 @@ Namespace Program
                 Assert.Equal("YOUHAVEMUTATED|", anna.Ask("IWANT2MUTATE|UPDATE orders SET notitie = 'no ice' WHERE tafel = '7'"))
                 Assert.Equal("no ice", Server.Scalar("SELECT notitie FROM orders WHERE tafel = '7'"))
                 Assert.Equal("ERRORUPDATE|", anna.Ask("IWANT2MUTATE|UPDATE nowhere SET nothing = 1"))
-                Leave(anna, "Mutating")
+                S.Leave(anna, "Mutating")
             End Using
         End Sub
 
@@ -149,9 +139,9 @@ Namespace Program
                       End Sub, Dialogs.Reply(DialogResult.OK))
                 Assert.Equal("TRYAGAIN", bob.Receive())
                 Assert.Equal("CHAT|Bert" & Server.Texts.GetString("InfDisconnected"), anna.Receive())
-                Assert.Equal({"Anne"}, Connected())
+                Assert.Equal({"Anne"}, S.Connected())
                 anna.Send("DISCONNECT|")
-                Assert.True(Server.WaitFor(Function() Connected().Length = 0))
+                Assert.True(Server.WaitFor(Function() S.Connected().Length = 0))
             End Using
         End Sub
 

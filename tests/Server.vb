@@ -69,6 +69,16 @@ Namespace Program
             Return Run(Function() Dialogs.Messages.ToList())
         End Function
 
+        Public Function Connected() As String()
+            Return Run(Function() Item(Of ListBox)("lstConnected").Items.Cast(Of String)().ToArray())
+        End Function
+
+        ''' <summary>Disconnects the waiter and waits until the server has let it go.</summary>
+        Public Sub Leave(ByVal waiter As Waiter, ByVal name As String)
+            waiter.Send("DISCONNECT|")
+            Assert.True(Server.WaitFor(Function() Not Connected().Contains(name)))
+        End Sub
+
         ''' <summary>A control of the main window, or one of its components, by name.</summary>
         Public Function Item(Of T)(ByVal name As String) As T
             Return DirectCast(GetType(DigiWaiterServer.MainForm).GetProperty(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).GetValue(Form), T)
