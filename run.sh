@@ -40,7 +40,9 @@ test)
     dotnet build tests/Tests.vbproj -nologo -v q
     # The libraries and the program are tested in two runs: Mono's WinForms serves one window
     # thread a process, and the program's tests run it on a thread of its own.
+    # The PDF printer makes its folder only with its first page; the tests look in it before that.
     export PDF_DIR="$HOME/PDF"
+    mkdir -p "$PDF_DIR"
     passed=0 failed=0
     for part in "-nonamespace Tests.Program" "-namespace Tests.Program"; do
         home=$(mktemp -d) out=$(mktemp)
@@ -67,7 +69,10 @@ start)
     data="$HOME/DigiWaiterServer"
     mkdir -p "$data"
     [ -f "$data/digiwaiter.mdb" ] || sqlite3 "$data/digiwaiter.mdb" < 002_DigiWaiterServer/src/digiwaiter.sql
-    [ -f "$data/afbeeldingprog.jpg" ] || cp 002_DigiWaiterServer/src/afbeeldingprog.jpg "$data/"
+    # The logo is written as afbeeldingprog.JPG and read as afbeeldingprog.jpg: with MONO_IOMAP
+    # both names open the one file when only the first is there.
+    [ -f "$data/afbeeldingprog.JPG" ] || cp 002_DigiWaiterServer/src/afbeeldingprog.jpg "$data/afbeeldingprog.JPG"
+    rm -f "$data/afbeeldingprog.jpg"
     cp stubs/LiveUpdater/bin/Debug/LiveUpdater.exe "$data/"
     cd 002_DigiWaiterServer/src/bin/Debug
     MONO_HELP_VIEWER=xchm on_display mono DigiWaiterServer.exe
