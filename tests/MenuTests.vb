@@ -57,6 +57,8 @@ Namespace Program
                 Assert.NotNull(S.Run(Function() S.Item(Of PictureBox)("picCompany").Image))
                 Assert.Equal("Merci", Server.Scalar("SELECT factuurtekst FROM generalsettings"))
                 Assert.Equal(New FileInfo(Logo).Length + 1, DirectCast(Server.Scalar("SELECT afbeeldingprog FROM generalsettings"), Byte()).Length)
+                ' The stored settings tell the next start to load the new picture.
+                Assert.True(New DigiWaiterServer.My.MySettings().PicChanged)
                 ' With the pick list to be complete, a table whose lines are not ready is not billed.
                 Server.AddOrderLine("25", "Kitchen", "Stew")
                 Using waiter As New Waiter

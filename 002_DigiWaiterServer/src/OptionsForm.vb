@@ -64,12 +64,12 @@ Partial Public Class OptionsForm
         If Len(txtAfbPrint.Text) > 0 Then
             UpdateGeneralAfbeeldingPrint()
         End If
-        My.Settings.Save()
         If Len(txtAfbProg.Text) > 0 Then
             UpdateGeneralAfbeeldingProg()
             My.Settings.PicChanged = True
             CType(Owner, MainForm).picCompany.Image = picAfbProg.Image
         End If
+        My.Settings.Save()
         ' Only writes when the text differs from the values captured in LoadSettings.
         If OldCompName <> txtBedrijfsnaam.Text Or OldInvText <> txtInvoicetext.Text Then
             UpdateTexts(txtInvoicetext.Text, txtBedrijfsnaam.Text)
