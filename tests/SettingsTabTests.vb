@@ -37,8 +37,18 @@ Namespace Program
             For Each text As String In {"InfItemSetSaved", "InfTaxSaved", "InfEmpSaved", "InfMemoSetSaved"}
                 Assert.Contains(Server.Texts.GetString(text), saved)
             Next
-            ' The VAT choice of the products grid knows the new rate.
-            Assert.Contains(21.0, S.Run(Function() S.Item(Of DigiWaiterServer.digiwaiterDataSet)("DigiwaiterDataSet").vatpct.Rows.Cast(Of DataRow)().Select(Function(r) CDbl(r("vatpct"))).ToArray()))
+            ' The VAT list of the products grid offers the new rate, and a rate chosen there is saved.
+            S.Run(Sub()
+                      Dim grid As DataGrid = S.Item(Of DataGrid)("dgProducts")
+                      Dim rates As ComboBox = DirectCast(GetType(DigiWaiterServer.MainForm).GetField("cmbVAT", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(S.Form), ComboBox)
+                      grid.CurrentCell = New DataGridCell(Table("dgProducts").Rows.IndexOf(Table("dgProducts").Select("Artikelnummer = 20")(0)), 8)
+                      rates.SelectedIndex = rates.FindStringExact("21")
+                      Server.Raise(rates, "OnSelectionChangeCommitted", EventArgs.Empty)
+                      S.Item(Of Button)("btnSaveProd").PerformClick()
+                  End Sub, Dialogs.Reply(DialogResult.OK))
+            Assert.Equal(21.0, Convert.ToDouble(Server.Scalar("SELECT vatpct FROM products WHERE Artikelnummer = 20")))
+            ' Saving a VAT rate leaves the products as they were.
+            Assert.Equal("Cola", Server.Scalar("SELECT ProdName FROM products WHERE Artikelnummer = 1"))
         End Sub
 
         <Fact>
@@ -83,9 +93,10 @@ Namespace Program
             Assert.Equal("PDF", Server.Scalar("SELECT printer FROM categories WHERE CategoryID = 1"))
 
             S.Run(Sub()
+                      Table("dgCategories").Rows.Add(3, "Desserts", False, DBNull.Value, "")
                       Dim grid As DataGrid = S.Item(Of DataGrid)("dgCategories")
                       grid.Focus()
-                      grid.CurrentCell = New DataGridCell(1, 3)
+                      grid.CurrentCell = New DataGridCell(2, 3)
                       Server.Raise(grid, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
                       Dim images As AdvancedComboBox.AdvancedComboBox = S.Item(Of AdvancedComboBox.AdvancedComboBox)("cbo")
                       Assert.True(images.Visible)
@@ -94,10 +105,34 @@ Namespace Program
                       images.SelectedIndex = 3
                       Server.Raise(images, "OnSelectionChangeCommitted", EventArgs.Empty)
                       ' A click on the button takes the focus from the box.
-                      Server.Raise(images, "OnLostFocus", EventArgs.Empty)
+                      S.Item(Of Button)("btnSaveCategory").Focus()
                       S.Item(Of Button)("btnSaveCategory").PerformClick()
                   End Sub, Dialogs.Reply(DialogResult.OK))
-            Assert.Equal(3L, Convert.ToInt64(Server.Scalar("SELECT ImageIndex FROM categories WHERE CategoryID = 2")))
+            Assert.Equal(3L, Convert.ToInt64(Server.Scalar("SELECT ImageIndex FROM categories WHERE CategoryID = 3")))
+        End Sub
+
+        <Fact>
+        Public Sub RefreshShowsTheDatabaseAndALaterSaveChangesOnlyWhatWasEdited()
+            S.ShowTab(3)
+            Server.Execute("INSERT INTO memotext (memotext) VALUES ('Well done')")
+            S.Run(Sub()
+                      ' A memo typed over and left unsaved.
+                      Dim grid As DataGrid = S.Item(Of DataGrid)("dgMemo")
+                      Server.ClickCell(grid, 0, 1)
+                      Dim typing As TextBox = DirectCast(grid.TableStyles(0).GridColumnStyles(1), DataGridTextBoxColumn).TextBox
+                      Server.Raise(typing, "OnKeyPress", New KeyPressEventArgs("R"c))
+                      typing.Text = "Rare"
+                      S.Item(Of Button)("btnRefreshSettings").Focus()
+                      S.Item(Of Button)("btnRefreshSettings").PerformClick()
+                      Assert.Equal(Server.Scalar("SELECT memotext FROM memotext ORDER BY myid LIMIT 1"), grid.Item(0, 1))
+                      Assert.Contains("Well done", Table("dgMemo").Rows.Cast(Of DataRow)().Select(Function(r) CStr(r("memotext"))))
+                      ' A new memo after the refresh is the only change saved.
+                      Table("dgMemo").Rows.Add(DBNull.Value, "Medium")
+                      Server.ClickCell(grid, 1, 1)
+                      S.Item(Of Button)("btnSaveMemo").PerformClick()
+                  End Sub, Dialogs.Reply(DialogResult.OK))
+            Assert.Equal(0L, Server.Scalar("SELECT count(*) FROM memotext WHERE memotext = 'Rare'"))
+            Assert.Equal(2L, Server.Scalar("SELECT count(*) FROM memotext WHERE memotext IN ('No ice', 'Medium')"))
         End Sub
 
         <Fact>

@@ -195,6 +195,13 @@ Partial Public Class MainForm
     'Setup Tab For the setting office data.
 
     Private Sub SetupSettingsTab()
+        ' Under Mono a grid still bound while its table is refilled puts the text last typed into
+        ' its first row: the grids are bound again below.
+        dgCategories.DataSource = Nothing
+        dgProducts.DataSource = Nothing
+        dgVAT.DataSource = Nothing
+        dgEmployee.DataSource = Nothing
+        dgMemo.DataSource = Nothing
         ' Must run first: the grid setup methods read MyDs.Tables(...).TableName, and those tables
         ' only exist after Fill.
         FillConfigDataSet()
@@ -393,7 +400,8 @@ Partial Public Class MainForm
 
 
         End With
-        AddHandler cmbVAT.SelectedIndexChanged, AddressOf Me.ClickCBO
+        ' Only the user's choice writes the cell: a refill of the VAT rates changes the selection too.
+        AddHandler cmbVAT.SelectionChangeCommitted, AddressOf Me.ClickCBO
 
         ' The array order sets the left-to-right column order in the grid.
         TableStyle.GridColumnStyles.AddRange(New DataGridColumnStyle() {MyNo, MyCatID, myprodname, myprice, myStatus, myStock, ObeyStock, myShortdesc, myVATPct})

@@ -318,6 +318,8 @@ Partial Public Class MainForm
         cmbVAT.Cursor = Cursors.Arrow
         cmbVAT.DropDownStyle = ComboBoxStyle.DropDownList
         cmbVAT.Dock = DockStyle.Fill
+        ' Under Mono a combo box bound after the form is shown gets no items without the form's context.
+        cmbVAT.BindingContext = Me.BindingContext
         cmbVAT.DataSource = VatpctBindingSource
         cmbVAT.DisplayMember = "vatpct"
         cmbVAT.ValueMember = "vatpct"
@@ -397,6 +399,10 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub cbo_Leave(ByVal sender As Object, ByVal e As System.EventArgs)
+        ' Mono raises Leave before LostFocus: the chosen image is written here too.
+        If _isEditing = True Then
+            dgCategories.Item(dgCategories.CurrentRowIndex, 3) = cbo.SelectedIndex
+        End If
         _isEditing = False
         cbo.Hide()
 
