@@ -400,11 +400,7 @@ Partial Public Class MainForm
 
     Private Sub cbo_Leave(ByVal sender As Object, ByVal e As System.EventArgs)
         ' Mono raises Leave before LostFocus: the chosen image is written here too.
-        If _isEditing = True Then
-            dgCategories.Item(dgCategories.CurrentRowIndex, 3) = cbo.SelectedIndex
-        End If
-        _isEditing = False
-        cbo.Hide()
+        Call cbo_LostFocus(sender, e)
 
     End Sub
 
