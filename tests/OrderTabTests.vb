@@ -90,7 +90,7 @@ Namespace Program
             S.Run(Sub()
                       S.Item(Of CheckBox)("chkPrint2Printer").Checked = False
                       S.Item(Of Button)("btnPrintSpecial").PerformClick()
-                  End Sub, Server.Answering("21"))
+                  End Sub, AddressOf PrintingThePreview)
             Dim special As String = Server.PrintedSince(since)
             Assert.Contains("Table :21", special)
             Assert.Contains("Pasta", special)
@@ -98,6 +98,21 @@ Namespace Program
             S.Run(Sub() S.Item(Of Button)("btnClose").PerformClick(), Server.Answering("21"))
             Assert.Contains(Server.Texts.GetString("InfTable") & "21" & Server.Texts.GetString("InfIsClosed"), S.Messages())
             Assert.Equal(True, Server.Scalar("SELECT gesloten FROM orders WHERE prodname = 'Pasta'"))
+        End Sub
+
+        ''' <summary>
+        ''' Answers the table's input box with 21, and prints the special invoice's preview as its
+        ''' Print button does on Windows before the user closes it (Mono's preview cannot print it).
+        ''' </summary>
+        Private Shared Sub PrintingThePreview(ByVal f As Form, ByVal text As String)
+            Dim preview As PrintPreviewDialog = TryCast(f, PrintPreviewDialog)
+            If preview Is Nothing Then
+                Server.Answering("21")(f, text)
+                Return
+            End If
+            preview.Document.PrintController = New Drawing.Printing.StandardPrintController
+            preview.Document.Print()
+            preview.DialogResult = DialogResult.Cancel
         End Sub
 
         <Fact>
