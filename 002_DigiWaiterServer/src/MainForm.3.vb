@@ -259,7 +259,7 @@ Partial Public Class MainForm
                     End If
                 End If
 
-                MyDs.Tables(0).ImportRow(TmpRow)
+                Me.Invoke(New MethodInvoker(Sub() MyDs.Tables(0).ImportRow(TmpRow)))     'the orders grid shows this table: it moves on the GUI thread
             Next
 
             myDataAdapter.Update(MyDs, "orders")                                    'de 'orders' naam bepaald het doeltabel in de invoegstatements
