@@ -183,6 +183,9 @@ Public Class UserConnection
 
             End If
 
+            ' Nothing read: the handheld has closed the connection, and a new read would end at once.
+            If bytesRead = 0 Then Close() : Exit Sub
+
             ' Start a new data-receive
             Try
                 SyncLock MainClient.GetStream
