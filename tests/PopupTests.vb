@@ -43,16 +43,18 @@ Public Class PopupTests
     End Sub
 
     <Fact>
-    Public Sub ThemeAndIconAreApplied()
-        Dim back As Color, title As Color, icon As Image = Nothing
+    Public Sub ThemeIconAndPositionAreApplied()
+        Dim back As Color, title As Color, icon As Image = Nothing, place As Point
         Using New Dialogs(Sub(f, text)
+                              place = f.Location
                               back = f.BackColor
                               title = Dialogs.Find(Of Label)(f, "lblTitle").BackColor
                               icon = Dialogs.Find(Of PictureBox)(f, "picIcon").Image
                               f.DialogResult = DialogResult.OK
                           End Sub)
-            Call New frmTip().ShowMessage("x", "y", IconStyles.Exclaimation, themes:=Themes.Goldy)
+            Call New frmTip().ShowMessage("x", "y", IconStyles.Exclaimation, xpos:=120, ypos:=140, themes:=Themes.Goldy)
         End Using
+        Assert.Equal(New Point(120, 140), place)
         Assert.Equal(Color.Gold, back)
         Assert.Equal(Color.SaddleBrown, title)
         Assert.NotNull(icon)

@@ -54,7 +54,8 @@ Public Class frmTip
             txtTip.LoadFile(sRTFFilename)
         End If
         ' The popup opens at the mouse pointer whenever either coordinate is 0. A fixed position
-        ' needs both xpos and ypos nonzero.
+        ' needs both xpos and ypos nonzero. A manual start position keeps the location set here.
+        Me.StartPosition = FormStartPosition.Manual
         If xpos = 0 Or ypos = 0 Or (xpos = 0 And ypos = 0) Then
             Me.SetDesktopLocation(MousePosition.X, MousePosition.Y)
         Else
