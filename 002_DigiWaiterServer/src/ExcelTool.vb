@@ -13,7 +13,7 @@ Public Class ExcelTool
         Try
             conn.Open()
         Catch ex As Exception
-
+            Throw
         End Try
 
         Dim schema As DataTable = conn.GetOleDbSchemaTable(OleDb.OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing, "TABLE"})
@@ -26,7 +26,7 @@ Public Class ExcelTool
             Return ds.Tables(0)
 
         Catch ex As Exception
-
+            Throw
         Finally
             conn.Close()
         End Try

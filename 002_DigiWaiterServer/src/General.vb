@@ -81,7 +81,10 @@ Module General
                 strm.Close()
                 strm = Nothing
                 strm = New FileStream(programdata & MyPhoto & ".JPG", FileMode.Open)
-                bm = New Bitmap(strm)
+                ' The copy keeps no hold on the stream, which is closed next.
+                Using loaded As New Bitmap(strm)
+                    bm = New Bitmap(loaded)
+                End Using
                 strm.Close()
                 strm = Nothing
                 MyPicBox.Image = bm

@@ -13,7 +13,7 @@ Public Class IOTool
     ''' </summary>
     Public Function AppliPath(ByVal MyFilename As String) As String
         ' application path
-        Dim ApplicationPath As String = System.Reflection.Assembly.GetExecutingAssembly().GetName.CodeBase
+        Dim ApplicationPath As String = System.Reflection.Assembly.GetExecutingAssembly().Location
         ' actual directory path
         Dim ApplicationDirectory As String = Path.GetDirectoryName(ApplicationPath)
         ' path to a file in the directory
@@ -171,7 +171,8 @@ Public Class IOTool
         ' loop the rows and import into the filter datatable
         For i As Integer = 0 To drFilteredDataRows.GetUpperBound(0)
             drCatRows = MyCatTable.Select("CategoryID=" & CStr(drFilteredDataRows(i).Item("CatId")))
-            If CStr(drCatRows(0).Item("Available")) = "True" Then
+            ' A product whose category is not in the table is left out with the unavailable ones.
+            If drCatRows.Length > 0 AndAlso CStr(drCatRows(0).Item("Available")) = "True" Then
                 dtFilteredTable.ImportRow(drFilteredDataRows(i))
             End If
 

@@ -111,10 +111,10 @@ Partial Public Class MainForm
                 My.Settings.PicChanged = False
             Else
                 Dim myTool As New IOTool
-                Dim myStream As New System.IO.FileStream(programdata & "\afbeeldingprog.jpg", IO.FileMode.Open)
-                Dim myBitmap As New Bitmap(myStream)
-                myStream.Close()
-                picCompany.Image = myBitmap
+                ' The copy keeps no hold on the file, which is closed here even when it holds no picture.
+                Using myStream As New System.IO.FileStream(programdata & "\afbeeldingprog.jpg", IO.FileMode.Open), myBitmap As New Bitmap(myStream)
+                    picCompany.Image = New Bitmap(myBitmap)
+                End Using
             End If
 
         Catch ex As Exception
@@ -144,10 +144,9 @@ Partial Public Class MainForm
 
 
             Try
-                Dim myStream As New System.IO.FileStream(Application.StartupPath & "\" & My.Settings.PartnerLogo, IO.FileMode.Open)
-                Dim myBitmap As New Bitmap(myStream)
-                picPartner.Image = myBitmap
-                myStream.Close()
+                Using myStream As New System.IO.FileStream(Application.StartupPath & "\" & My.Settings.PartnerLogo, IO.FileMode.Open), myBitmap As New Bitmap(myStream)
+                    picPartner.Image = New Bitmap(myBitmap)
+                End Using
 
                 If picPartner.Image.Height > 90 Or picPartner.Image.Width > 120 Then
                     picPartner.SizeMode = PictureBoxSizeMode.StretchImage
@@ -170,11 +169,11 @@ Partial Public Class MainForm
         ' Check for the returned address
         Dim i As Integer
         For i = 0 To iphe.AddressList.Length - 1
-            If i = 1 Then
-                strLocalIP = vbNewLine & strLocalIP
+            If i >= 1 Then
+                strLocalIP = strLocalIP & vbNewLine
             End If
 
-            strLocalIP = iphe.AddressList(i).ToString
+            strLocalIP = strLocalIP & iphe.AddressList(i).ToString
 
 
         Next
@@ -442,10 +441,13 @@ Partial Public Class MainForm
                 Exit Select
             Case "ORDER"
 
-                While CurDigiOrder.Busy = True
-                    Thread.Sleep(100)
-                End While
-                CurDigiOrder.Busy = True
+                ' One waiter's order at a time: the next one waits here until the flag is free.
+                SyncLock CurDigiOrder
+                    While CurDigiOrder.Busy = True
+                        Thread.Sleep(100)
+                    End While
+                    CurDigiOrder.Busy = True
+                End SyncLock
                 CurDigiOrder.Owner = sender
                 UpdateViews(tokens(1))
 
@@ -518,13 +520,13 @@ Partial Public Class MainForm
 
         Dim myconnect As New OleDb.OleDbConnection(myConn.ConnectionString)
 
-        Dim sqlText As String = "SELECT * FROM ORDERS WHERE tafel = ? AND gesloten = 0 AND Format(DATUM, 'MM-DD-YYYY') >= d1 AND Format(DATUM, 'MM-DD-YYYY') <= d2"
+        Dim sqlText As String = "SELECT * FROM ORDERS WHERE tafel = ? AND gesloten = 0 AND Format(DATUM, 'YYYY-MM-DD') >= d1 AND Format(DATUM, 'YYYY-MM-DD') <= d2"
         Dim myCmd As New OleDb.OleDbCommand(sqlText, myconnect)
 
         myCmd.CommandType = CommandType.Text
         myCmd.Parameters.Add(New System.Data.OleDb.OleDbParameter("@tafel", If(MyTable, String.Empty)))
-        myCmd.Parameters.Add(New System.Data.OleDb.OleDbParameter("@d1", Format(MonthCalendar1.SelectionStart, "MM-dd-yyyy")))
-        myCmd.Parameters.Add(New System.Data.OleDb.OleDbParameter("@d2", Format(MonthCalendar1.SelectionEnd, "MM-dd-yyyy")))
+        myCmd.Parameters.Add(New System.Data.OleDb.OleDbParameter("@d1", Format(MonthCalendar1.SelectionStart, "yyyy-MM-dd")))
+        myCmd.Parameters.Add(New System.Data.OleDb.OleDbParameter("@d2", Format(MonthCalendar1.SelectionEnd, "yyyy-MM-dd")))
 
         Dim da As New System.Data.OleDb.OleDbDataAdapter
         Dim tool As New IOTool

@@ -33,6 +33,8 @@ Partial Public Class MainForm
         Catch ex As Exception
             Log(ex.ToString, LogWriter)
             MsgBox(ex.Message)
+            myConnection.Close()
+            Return String.Empty
         End Try
 
         Try
@@ -199,7 +201,7 @@ Partial Public Class MainForm
             CurDigiOrder.Busy = False
             Dim msg As String = String.Format("An error occurred: {0}", e.Error.Message)
             MessageBox.Show(msg)
-        Else
+        ElseIf CBool(e.Result) Then                 'DoWork has already told the waiter when the lines could not be added
             OrderAccepted(CurDigiOrder.Owner)
             CurDigiOrder.Owner = Nothing
             CurDigiOrder.Busy = False
@@ -241,6 +243,7 @@ Partial Public Class MainForm
                     TmpDiscount = Val(TmpRow("discount"))
                     TmpDiscount = Math.Max(0, Math.Min(100, TmpDiscount))
                 Catch exception As Exception
+                    TmpDiscount = 0
                 End Try
 
                 TmpRow("unitprice") = (Val(TmpArray(0)("unitprice")) * (1 - (TmpDiscount / 100)))               'getting the price
@@ -249,7 +252,7 @@ Partial Public Class MainForm
 
                 If TmpArray(0)("obeystock").ToString() = "True" Then    'Check the Product on Obeystock (or not). If True and Product stock = Null, nothing will happen. This matches behavior in the ClientOrderCode.
                     If Not IsDBNull(TmpArray(0)("stock")) Then          'Check for a 0-value or more.
-                        TmpStock = TmpArray(0)("stock") - TmpRow("QTY")
+                        TmpStock = MyProductTableAdapter.GetStock(TmpRow("artikelnummer")) - TmpRow("QTY")   'the database's stock: earlier lines and orders have lowered it since the products were read
 
                         If TmpStock < 0 Then TmpStock = 0                   'This is needed to prevent negative stocks (SQL BETWEEN Function includes the BOUNDARIES 0 AND 1000000000000 ^. Catch all OleDb Exceptions in the chain so the client knows of my plight <sniff>.
                         MyProductTableAdapter.UpdateStock(TmpStock, TmpRow("artikelnummer"))                ' this script updates the stock on the Products DB (server code only).
@@ -308,9 +311,9 @@ Partial Public Class MainForm
         Dim strQuery As String
 
         If chkShowClosed.Checked Then
-            strQuery = "SELECT * FROM ORDERS WHERE Format(DATUM, 'MM-DD-YYYY') >= d1 AND Format(DATUM, 'MM-DD-YYYY') <= d2"
+            strQuery = "SELECT * FROM ORDERS WHERE Format(DATUM, 'YYYY-MM-DD') >= d1 AND Format(DATUM, 'YYYY-MM-DD') <= d2"
         Else
-            strQuery = "SELECT * FROM ORDERS WHERE Format(DATUM, 'MM-DD-YYYY') >= d1 AND Format(DATUM, 'MM-DD-YYYY') <= d2 AND gesloten = 0"
+            strQuery = "SELECT * FROM ORDERS WHERE Format(DATUM, 'YYYY-MM-DD') >= d1 AND Format(DATUM, 'YYYY-MM-DD') <= d2 AND gesloten = 0"
         End If
 
         myDataAdapter.SelectCommand = New OleDbCommand(strQuery, myConn)                                    'choose which commandstring to use and add connection based on checkbox value
@@ -318,8 +321,8 @@ Partial Public Class MainForm
         MyCommandBuilder = New OleDbCommandBuilder(myDataAdapter)
 
         myDataAdapter.SelectCommand.CommandType = CommandType.Text
-        myDataAdapter.SelectCommand.Parameters.Add(New OleDbParameter("@d1", Format(MonthCalendar1.SelectionStart, "MM-dd-yyyy")))
-        myDataAdapter.SelectCommand.Parameters.Add(New OleDbParameter("@d2", Format(MonthCalendar1.SelectionEnd, "MM-dd-yyyy")))
+        myDataAdapter.SelectCommand.Parameters.Add(New OleDbParameter("@d1", Format(MonthCalendar1.SelectionStart, "yyyy-MM-dd")))
+        myDataAdapter.SelectCommand.Parameters.Add(New OleDbParameter("@d2", Format(MonthCalendar1.SelectionEnd, "yyyy-MM-dd")))
         myDataAdapter.SelectCommand.Parameters(0).OleDbType = OleDbType.Char
         myDataAdapter.SelectCommand.Parameters(1).OleDbType = OleDbType.Char
         myDataAdapter.SelectCommand.Parameters(0).Size = 1024
@@ -662,7 +665,7 @@ Partial Public Class MainForm
         Catch ex As Exception
             MsgBox(ex.ToString)
         Finally
-            MyDataReader.Close()
+            If MyDataReader IsNot Nothing Then MyDataReader.Close()
             myCommand.Connection.Close()
             myConn.Close()
             myCommand = Nothing

@@ -34,8 +34,8 @@ Partial Public Class MainForm
 
             MyVar = myCommand.ExecuteScalar
 
-            ' A printer column holding DBNull gives back an empty string, not Nothing.
-            If Not IsDBNull(MyVar) Then
+            ' A printer column holding DBNull, or no such category, gives back an empty string.
+            If Not IsDBNull(MyVar) And Not IsNothing(MyVar) Then
                 ReturnPrinter = MyVar.ToString
             Else
                 ReturnPrinter = ""
@@ -67,8 +67,8 @@ Partial Public Class MainForm
 
     'Sets the ID of the  newly Created record after it is added to the DB
     Sub RowEmployeeUpdatedEventHandler(ByVal sender As Object, ByVal e As System.Data.OleDb.OleDbRowUpdatedEventArgs)
-        ' Runs on RowUpdated, after the insert has been sent, so the Id set here changes the key
-        ' held in the DataSet row. Example: if the highest Id is 41, the new row gets 42.
+        ' Runs on RowUpdated, after the insert has been sent, so the highest Id is the new row's, and
+        ' the Id set here is the key held in the DataSet row.
         Dim myCmd As OleDbCommand
         myCmd = New OleDbCommand("Select max(Id) from Employee", myConn)
         Dim MaxId As Integer
@@ -78,7 +78,6 @@ Partial Public Class MainForm
                 ' No Open call here: this relies on myConn being open, which it is while the
                 ' adapter's Update is running.
                 MaxId = myCmd.ExecuteScalar
-                MaxId = MaxId + 1
                 e.Row("Id") = MaxId
             End If
         Catch Exc As System.NullReferenceException
@@ -123,7 +122,9 @@ Partial Public Class MainForm
             MaxId = 0
             If e.StatementType = StatementType.Insert Then
                 If myConn.State = ConnectionState.Closed Then myConn.Open()
-                MaxId = myCmd.ExecuteScalar
+                ' An empty table has no max, and its first rate gets 1.
+                Dim MaxVat As Object = myCmd.ExecuteScalar
+                If Not IsDBNull(MaxVat) Then MaxId = MaxVat
                 MaxId = MaxId + 1
                 e.Row("vatid") = MaxId
             End If
@@ -135,7 +136,7 @@ Partial Public Class MainForm
 
     End Sub
 
-    'To create a new Primary key value for a new order.
+    'Puts the Primary key value of a new order, given by the database on insert, in its DataSet row.
 
     Sub RowOrdersUpdatedEventHandler(ByVal sender As Object, ByVal e As System.Data.OleDb.OleDbRowUpdatedEventArgs)
         Dim myCmd As OleDbCommand
@@ -145,7 +146,6 @@ Partial Public Class MainForm
         Try
             If e.StatementType = StatementType.Insert Then
                 MaxId = myCmd.ExecuteScalar
-                MaxId = MaxId + 1
                 e.Row("OrderNummer") = MaxId
             End If
         Catch Exc As System.NullReferenceException

@@ -170,11 +170,11 @@ Partial Public Class MainForm
             myDataAdapter.Update(MyDs, "orders")
 
             OrderDS = Nothing
+            MsgBox(My.Resources.InfRecUpdated, MsgBoxStyle.Information, System.Reflection.Assembly.GetExecutingAssembly().GetName().Name)
         Catch myoledbException As OleDbException
             MsgBox(myoledbException.ToString)
         End Try
 
-        MsgBox(My.Resources.InfRecUpdated, MsgBoxStyle.Information, System.Reflection.Assembly.GetExecutingAssembly().GetName().Name)
         Connect2Database()
     End Sub
 
@@ -536,7 +536,7 @@ Partial Public Class MainForm
         End While
         drTypes.Close()
         General.myConn.Close()
-        lstCategorie.SelectedIndex = 0
+        If lstCategorie.Items.Count > 0 Then lstCategorie.SelectedIndex = 0
     End Sub
 
 End Class

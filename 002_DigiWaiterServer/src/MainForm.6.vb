@@ -94,7 +94,7 @@ Partial Public Class MainForm
         End With
         gstxtWaiter = New DataGridTextBoxColumn
         With gstxtWaiter
-            .HeaderText = My.Resources.InfTable
+            .HeaderText = My.Resources.InfEmployee
             .MappingName = "waiter"
             .Width = MYDg.Width * 0.12 * MyFactor
             .NullText = ""
@@ -546,10 +546,10 @@ Partial Public Class MainForm
         ' A result of 1 is OK.
         If MyDlgResult = 1 Then
             Try
-                ' Application.Exit returns to this handler, so the updater is still started.
-                ' The message loop ends after the handler returns.
-                Application.Exit()
+                ' The program ends only once the updater has started. Application.Exit returns to
+                ' this handler, and the message loop ends after the handler returns.
                 Process.Start(General.programdata & "LiveUpdater.exe")
+                Application.Exit()
             Catch ex As Exception
                 MsgBox(My.Resources.InfLUEngineNotFound, MsgBoxStyle.Critical, Assembly.GetExecutingAssembly().GetName().Name)
             End Try

@@ -31,6 +31,8 @@ Partial Public Class MainForm
             If IsNumeric(MyCurTable) = False Then 'check not numbers, and check abort 
                 If Not MyCurTable = "" Then 'if i hit abort from msgbox 
                     MessageBox.Show(My.Resources.ErrNumbersOnly, My.Resources.ErrNumbersOnly, MessageBoxButtons.OK, MessageBoxIcon.Exclamation) : AlreadyPrinting = False : Exit Sub
+                Else
+                    Exit Sub
                 End If
             End If
 
@@ -62,7 +64,7 @@ Partial Public Class MainForm
                 If chkPrint2Printer.Checked = True Then
 
                 Else
-                    myPrinter = New PrintInvoiceSpecial(MyMemoTable, "defau", 300, 300, 0, 0, 50, True)
+                    myPrinter = New PrintInvoiceSpecial(MyMemoTable, "", 300, 300, 0, 0, 50, True)
                 End If
             Else
                 'no records found for cur table
@@ -171,7 +173,7 @@ Partial Public Class MainForm
 
 
     Private Sub MainForm_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyUp
-        If e.KeyCode = Keys.P And e.KeyCode = Keys.L And e.Alt Then
+        If e.Alt AndAlso (e.KeyCode = Keys.P Or e.KeyCode = Keys.L) Then
             frmPartner.ShowDialog()
         End If
 
@@ -291,27 +293,27 @@ Partial Public Class MainForm
 
         Dim R As DataRow
         Dim MyRowToDelete As Integer
-        ' CurrentRowIndex is a position in the grid, and it is used as an index into the Orders
-        ' table rows, so the grid must show those rows in table order.
+        ' CurrentRowIndex is a position in the grid, which shows the table's default view in the
+        ' order the user sorted it; -1 when no row is selected.
         MyRowToDelete = dgOrder.CurrentRowIndex
-
+        If MyRowToDelete < 0 Then Exit Sub
 
         'edit both - jet database and dataset
-        R = MyDs.Tables("Orders").Rows(MyRowToDelete)
+        R = MyDs.Tables("Orders").DefaultView(MyRowToDelete).Row
         ' Delete only marks the row, and Update then sends the delete to the database. The lookup
         ' by "orders" still finds "Orders" because DataSet table names match without regard to
         ' case when there is no exact match.
         R.Delete()
         Try
             myDataAdapter.Update(MyDs, "orders")
-            ' OrderDS is cleared only when the update succeeds.
+            ' OrderDS is cleared, and the user told, only when the update succeeds.
             OrderDS = Nothing 'make sure that rows left are refreshed next time
+            MsgBox(My.Resources.InfRecUpdated, MsgBoxStyle.Information, System.Reflection.Assembly.GetExecutingAssembly.GetName.Name)
         Catch ex As OleDbException
             MsgBox(ex.ToString)
 
         End Try
 
-        MsgBox(My.Resources.InfRecUpdated, MsgBoxStyle.Information, System.Reflection.Assembly.GetExecutingAssembly.GetName.Name)
         Connect2Database()
 
     End Sub

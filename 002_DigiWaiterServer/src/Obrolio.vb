@@ -26,7 +26,7 @@ Public Class PrintInvoiceSpecial
         Dim _previewDlg As PrintPreviewDialog
         Dim _printDlgResult As DialogResult
 
-        ' This is set True only in EndPrint, so it stays False if printing never starts.
+        ' This is set True only in EndPrint of a print, so it stays False if only the preview runs.
         Me.Printed = False
 
         ' Initialize the PrintDocument. 
@@ -34,10 +34,11 @@ Public Class PrintInvoiceSpecial
 
         Me._SourcePrintTable = MyPrintTable
         Me._PDoc.DocumentName = "DigiWaiter Invoice"
-        Me._PDoc.PrinterSettings.PrinterName = Me._PDoc.PrinterSettings.PrinterName
+        ' An empty name selects the default printer.
+        Me._PDoc.PrinterSettings.PrinterName = If(MyPrinterName = "", Me._PDoc.PrinterSettings.PrinterName, MyPrinterName)
 
         ' Set the size of the page for this report.
-        Me._PDoc.DefaultPageSettings.PaperSize = New System.Drawing.Printing.PaperSize("Custom", MyPageHeight, MyPageWidth)
+        Me._PDoc.DefaultPageSettings.PaperSize = New System.Drawing.Printing.PaperSize("Custom", MyPageWidth, MyPageHeight)
         Me.m_Height = MyPageHeight
         Me.m_Width = MyPageWidth
         Me.m_Leftmargin = MyLeftmargin
@@ -58,6 +59,7 @@ Public Class PrintInvoiceSpecial
         If (_printDlgResult = System.Windows.Forms.DialogResult.OK) Then
             _PDoc.Print()
         End If
+        _previewDlg.Dispose()
 
     End Sub
 
@@ -170,6 +172,7 @@ Public Class PrintInvoiceSpecial
         ' print the footer -- only a page number in this example 
         '
         centerText(e.Graphics, "Page " & _currentPage.ToString, _bodyFont, _defaultBrush, _footerRect)
+        _marginPen.Dispose()
 
         '
         ' now test to see if we need to reprint again...
@@ -202,7 +205,8 @@ Public Class PrintInvoiceSpecial
     Private Sub _PDoc_EndPrint(ByVal sender As System.Object, ByVal e As System.Drawing.Printing.PrintEventArgs) Handles _PDoc.EndPrint
         _headerFont.Dispose()
         _bodyFont.Dispose()
-        Printed = True
+        _bodyBoldFont.Dispose()
+        If e.PrintAction <> Printing.PrintAction.PrintToPreview Then Printed = True
 
     End Sub
 
@@ -481,7 +485,8 @@ Public Class PrintItem
         ' 
         ' Make sure not to overrun physical page boundaries 
         '
-        While _currentLine + 1 < _linesPerBody And citem < _SourcePrintRows.Length
+        ' Each row draws five lines, and all five must fit in the body.
+        While _currentLine + 5 < _linesPerBody And citem < _SourcePrintRows.Length
             myrow = _SourcePrintRows(citem)
             citem = citem + 1
             Try
@@ -534,6 +539,7 @@ Public Class PrintItem
         ' print the footer -- only a page number in this example 
         '
         centerText(e.Graphics, "Page " & _currentPage.ToString, _bodyFont, _defaultBrush, _footerRect)
+        _marginPen.Dispose()
 
         '
         ' now test to see if we need to reprint again...
@@ -567,6 +573,7 @@ Public Class PrintItem
     Private Sub _PDoc_EndPrint(ByVal sender As System.Object, ByVal e As System.Drawing.Printing.PrintEventArgs) Handles _PDoc.EndPrint
         _headerFont.Dispose()
         _bodyFont.Dispose()
+        _bodyBoldFont.Dispose()
         Printed = True
 
     End Sub
@@ -777,6 +784,7 @@ Public Class PrintProceedTable
 
         ' The slip is always exactly one page.
         e.HasMorePages = False
+        _marginPen.Dispose()
 
 
     End Sub
@@ -797,6 +805,7 @@ Public Class PrintProceedTable
     Private Sub _PDoc_EndPrint(ByVal sender As System.Object, ByVal e As System.Drawing.Printing.PrintEventArgs) Handles _PDoc.EndPrint
         _headerFont.Dispose()
         _bodyFont.Dispose()
+        _bodyBoldFont.Dispose()
         Printed = True
 
     End Sub
@@ -903,7 +912,9 @@ Public Class CustomPrintDocument
         ' after it, so whatever a handler set is overridden and the document is always one page.
         MyBase.OnPrintPage(e)
 
-        e.Graphics.DrawString("this is a test", New Font("Arial", 24), Brushes.Black, 100, 100)
+        Using testFont As New Font("Arial", 24)
+            e.Graphics.DrawString("this is a test", testFont, Brushes.Black, 100, 100)
+        End Using
         e.HasMorePages = False
 
     End Sub

@@ -14,6 +14,7 @@ Partial Class OptionsForm
     Friend WithEvents mainMenu As System.Windows.Forms.MainMenu
 
     Protected Overloads Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso components IsNot Nothing Then components.Dispose()
         MyBase.Dispose(disposing)
     End Sub
     Friend WithEvents PictureBox2 As System.Windows.Forms.PictureBox

@@ -20,7 +20,7 @@ Partial Public Class OptionsForm
     End Sub
 
     Private Sub OptionsForm_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyUp
-        If e.Alt And Keys.P And Keys.L Then
+        If e.Alt AndAlso (e.KeyCode = Keys.P Or e.KeyCode = Keys.L) Then
             frmPartner.ShowDialog()
         End If
     End Sub
@@ -50,7 +50,7 @@ Partial Public Class OptionsForm
         My.Settings.Picktemplate = CStr(cmbPickTemplate.SelectedItem)
         My.Settings.NoPicklists = numTxtPicklist.Text
         '#73 Print Interval
-        My.Settings.PrintInterval = CShort(CDbl(numPrintInterval.Text) * 1000)
+        My.Settings.PrintInterval = CInt(CDbl(numPrintInterval.Text) * 1000)
         ' Copies the new values into the shared fields so they match what was just saved.
         MyVat = numtxtVAT.Text
         MyCompPick = chkComplMandatory.Checked
@@ -207,7 +207,9 @@ Partial Public Class OptionsForm
         Try
             If dlg.ShowDialog() = DialogResult.OK Then
                 txtAfbPrint.Text = dlg.FileName
-                ' Image.FromFile keeps the file open for as long as the image is in use.
+                ' Image.FromFile keeps the file open for as long as the image is in use, so the
+                ' picture it replaces is disposed.
+                If picAfbPrint.Image IsNot Nothing Then picAfbPrint.Image.Dispose()
                 picAfbPrint.Image = System.Drawing.Image.FromFile(dlg.FileName)
                 picAfbPrint.SizeMode = PictureBoxSizeMode.StretchImage
                 picAfbPrint.Invalidate()
@@ -229,6 +231,7 @@ Partial Public Class OptionsForm
         Try
             If dlg.ShowDialog() = DialogResult.OK Then
                 txtAfbProg.Text = dlg.FileName
+                If picAfbProg.Image IsNot Nothing Then picAfbProg.Image.Dispose()
                 picAfbProg.Image = System.Drawing.Image.FromFile(dlg.FileName)
                 picAfbProg.SizeMode = PictureBoxSizeMode.StretchImage
                 picAfbProg.Invalidate()
@@ -241,11 +244,12 @@ Partial Public Class OptionsForm
     End Sub
 
     Public Function CheckPhotoLength(ByVal TargetFile As String) As Boolean
-        Dim tmpSourceFile As New IO.FileStream(TargetFile, IO.FileMode.OpenOrCreate, IO.FileAccess.Read, IO.FileShare.ReadWrite)
-        ' Only files under 100000 bytes pass.
-        If tmpSourceFile.Length < 100000 Then
-            Return True
-        End If
+        Using tmpSourceFile As New IO.FileStream(TargetFile, IO.FileMode.OpenOrCreate, IO.FileAccess.Read, IO.FileShare.ReadWrite)
+            ' Only files under 100000 bytes pass.
+            If tmpSourceFile.Length < 100000 Then
+                Return True
+            End If
+        End Using
         Return False
 
     End Function
@@ -265,9 +269,9 @@ Partial Public Class OptionsForm
     End Sub
 
     Private Sub txtPortNum_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtPortNum.Validating
-        ' Prompts only when the port differs from the value loaded. Non-numeric text makes CDbl
-        ' throw.
-        If CDbl(txtPortNum.Text) <> OrgPortNum Then
+        ' Prompts only when the port differs from the value loaded. Val reads empty or
+        ' non-numeric text as 0.
+        If Val(txtPortNum.Text) <> OrgPortNum Then
             MsgBox(My.Resources.InfPleaseRestart)
         End If
     End Sub

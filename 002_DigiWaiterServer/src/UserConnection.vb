@@ -8,7 +8,7 @@ Public Class UserConnection
 
     Private Const READ_BUFFER_SIZE As Integer = 50000
 
-    Private MainClient As New TcpClient
+    Private MainClient As TcpClient
     Private readBuffer(READ_BUFFER_SIZE) As Byte
 
     Private strName As String
@@ -56,10 +56,8 @@ Public Class UserConnection
         ' First create async callback to the initial stream reader
         readCallBack = New AsyncCallback(AddressOf StreamReceiver)
 
-        ' Start receiving data async
-        Dim ar As IAsyncResult = MainClient.GetStream.BeginRead(readBuffer, 0, READ_BUFFER_SIZE, readCallBack, MainClient.GetStream)
-        ' Wait until connection is established
-        ar.AsyncWaitHandle.WaitOne()
+        ' Start receiving data async: StreamReceiver handles it when it comes
+        MainClient.GetStream.BeginRead(readBuffer, 0, READ_BUFFER_SIZE, readCallBack, MainClient.GetStream)
 
     End Sub
 
@@ -227,11 +225,12 @@ Public Class UserConnection
             Dim Data As String = Encoding.UTF8.GetString(buffer)
             '... fire event...
             RaiseEvent LineReceived(Me, Data)
-            'Empty stream for reuse
-            streamRead.SetLength(0)
 
         Catch ex As Exception
             MsgBox(ex.ToString)
+        Finally
+            'Empty stream for reuse
+            streamRead.SetLength(0)
         End Try
 
     End Sub

@@ -52,6 +52,15 @@ Namespace digiwaiterDataSetTableAdapters
             Return Execute(command)
         End Function
 
+        ''' <summary>The stock that the database holds for the product now.</summary>
+        Public Function GetStock(ByVal artikelnummer As Integer) As Decimal
+            Dim stock As New DataTable
+            Dim command As New OleDbCommand("SELECT stock FROM products WHERE Artikelnummer = ?", Connection)
+            command.Parameters.AddWithValue("artikelnummer", artikelnummer)
+            Call New OleDbDataAdapter(command).Fill(stock)
+            Return stock.Rows(0)("stock")
+        End Function
+
         ''' <summary>Makes every product whose stock has run out unavailable.</summary>
         Public Function Disable0Stock() As Integer
             Return Execute(New OleDbCommand("UPDATE products SET available = 0 WHERE stock = 0", Connection))

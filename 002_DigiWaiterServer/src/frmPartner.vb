@@ -29,14 +29,13 @@ Public Class frmPartner
         'Alle benötigten Einstellungen aufrufen
         txtPartnerText.Text = My.Settings.PartnerText
         txtWebAddress.Text = My.Settings.PartnerSite
-        If Not My.Settings.PartnerLogo.ToString = String.Empty And My.Computer.FileSystem.FileExists(My.Settings.PartnerLogo.ToString) Then
+        If Not My.Settings.PartnerLogo.ToString = String.Empty And My.Computer.FileSystem.FileExists(Application.StartupPath & "\" & My.Settings.PartnerLogo) Then
 
             Try
                 'Holt das eigene Partnerlogo an die PictureBox
-                Dim oPictureStream As New IO.FileStream(Application.StartupPath & "\" & My.Settings.PartnerLogo, IO.FileMode.Open)
-                Dim partnerLogo As New Bitmap(oPictureStream) 'Bitmap erzeugen aus Stream
-                picPartner.Image = partnerLogo
-                oPictureStream.Close()
+                Using oPictureStream As New IO.FileStream(Application.StartupPath & "\" & My.Settings.PartnerLogo, IO.FileMode.Open), partnerLogo As New Bitmap(oPictureStream) 'Bitmap erzeugen aus Stream
+                    picPartner.Image = New Bitmap(partnerLogo) 'die Kopie braucht den Stream nicht mehr
+                End Using
                 ' Images over 90 high or 120 wide are stretched to the box, and smaller ones are
                 ' centered at their own size. A 100 × 80 image is centered, but a 130 × 80 image
                 ' is stretched.
@@ -59,7 +58,8 @@ Public Class frmPartner
     Private Sub btnLogin_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnLogin.Click
         Dim strpass As String = txtPassword.Text
         'Falls Passwort eingeben wurde
-        If strpass = "turnover" Then
+        ' The password is the application setting PartnerPassword in DigiWaiterServer.exe.config.
+        If strpass = My.Settings.PartnerPassword Then
             For Each childCrlRef As Control In Me.Controls
                 ' After login the visibility is reversed, so the neutral controls are hidden and
                 ' the settings controls appear.
@@ -167,7 +167,8 @@ Public Class frmPartner
         'Holt die Endung der Datei und speichert sie im tag.Value
         Try
             picPartner.Tag = IO.Path.GetExtension(MyFileName)
-            'Bild aus dem Open-Dialog an die PictureBox >picPartner< zuweisen
+            'Bild aus dem Open-Dialog an die PictureBox >picPartner< zuweisen; das vorige geht, wenn das Hauptfenster es nicht zeigt
+            If picPartner.Image IsNot Nothing AndAlso picPartner.Image IsNot MainForm.picPartner.Image Then picPartner.Image.Dispose()
             picPartner.Image = Image.FromFile(MyFileName)
         Catch tryerror As Exception
             MsgBox(My.Resources.ErrLoadFile, vbCritical, MainForm.Text)
@@ -190,15 +191,16 @@ Public Class frmPartner
     ''' refused.
     ''' </summary>
     Function CheckPhotoLength(ByVal TargetFile As String) As Boolean
-        Dim fStream As New IO.FileStream(TargetFile, IO.FileMode.OpenOrCreate, _
+        Using fStream As New IO.FileStream(TargetFile, IO.FileMode.OpenOrCreate, _
                                          IO.FileAccess.Read, IO.FileShare.ReadWrite)
 
-        'Prüfen, ob die Datei nicht größer als 200kByte ist
-        If fStream.Length < 204800 Then
-            'Zurückgeben für die weitere Verwendung
-            Return True
-        Else
-            Return False
-        End If
+            'Prüfen, ob die Datei nicht größer als 200kByte ist
+            If fStream.Length < 204800 Then
+                'Zurückgeben für die weitere Verwendung
+                Return True
+            Else
+                Return False
+            End If
+        End Using
     End Function
 End Class

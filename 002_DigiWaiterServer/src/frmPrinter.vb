@@ -18,9 +18,7 @@ Public Class frmPrinter
                 cbPrinters.SelectedIndex = cbPrinters.Items.IndexOf(myPrinter)
             End If
         Next
-        ' An item must already be selected here, so the default printer has to be among the
-        ' installed ones.
-        lblDefPrint.Text = "Default printer  -  " & cbPrinters.SelectedItem.ToString
+        lblDefPrint.Text = "Default printer  -  " & myDefName
     End Sub
 
 #End Region

@@ -40,12 +40,12 @@ Public Class frmReports
         Dim adoDataAdapter As New OleDbDataAdapter
         ' OleDb binds parameters by position, not by name, so d1 and d2 take the two parameters in
         ' the order they are added below.
-        adoCmd = New OleDbCommand("SELECT * FROM ORDERS WHERE Format(DATUM, 'MM-DD-YYYY') >= d1 AND Format(DATUM, 'MM-DD-YYYY') <= d2", General.myConn)
+        adoCmd = New OleDbCommand("SELECT * FROM ORDERS WHERE Format(DATUM, 'YYYY-MM-DD') >= d1 AND Format(DATUM, 'YYYY-MM-DD') <= d2", General.myConn)
         adoCmd.CommandType = CommandType.Text
-        ' Both dates use the same month-day-year text shape that Format produces on the database
-        ' side.
-        adoCmd.Parameters.Add(New OleDb.OleDbParameter("@d1", Format(MonthCalendar1.SelectionStart, "MM-dd-yyyy")))
-        adoCmd.Parameters.Add(New OleDb.OleDbParameter("@d2", Format(MonthCalendar1.SelectionEnd, "MM-dd-yyyy")))
+        ' Both dates use the same year-month-day text shape that Format produces on the database
+        ' side, so plain string comparison follows date order.
+        adoCmd.Parameters.Add(New OleDb.OleDbParameter("@d1", Format(MonthCalendar1.SelectionStart, "yyyy-MM-dd")))
+        adoCmd.Parameters.Add(New OleDb.OleDbParameter("@d2", Format(MonthCalendar1.SelectionEnd, "yyyy-MM-dd")))
         adoCmd.Parameters(0).OleDbType = OleDb.OleDbType.Char
         adoCmd.Parameters(1).OleDbType = OleDb.OleDbType.Char
         adoCmd.Parameters(0).Size = 1024

@@ -10,6 +10,7 @@ Public Class frmLogin
         If (MyPassCheck.PasswordMatchesInput) Then
             MsgBox(My.Resources.InfPasswordAccepted)
             ChangeDlg.ShowDialog()
+            ChangeDlg.Dispose()
         Else
             MsgBox(My.Resources.ErrInvalidPassword2)
             i += 1

@@ -53,6 +53,15 @@ Namespace My
             End Get
         End Property
         
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("turnover")>  _
+        Public ReadOnly Property PartnerPassword() As String
+            Get
+                Return CType(Me("PartnerPassword"),String)
+            End Get
+        End Property
+        
         <Global.System.Configuration.UserScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.Configuration.DefaultSettingValueAttribute("Replace this text with your text in DigiWaiterServer.exe.config!")>  _
@@ -296,9 +305,9 @@ Namespace My
         <Global.System.Configuration.UserScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.Configuration.DefaultSettingValueAttribute("20000")>  _
-        Public Property PrintInterval() As Short
+        Public Property PrintInterval() As Integer
             Get
-                Return CType(Me("PrintInterval"),Short)
+                Return CType(Me("PrintInterval"),Integer)
             End Get
             Set
                 Me("PrintInterval") = value
