@@ -19,7 +19,7 @@ Namespace Program
             Server.Execute("UPDATE categories SET printer = 'PDF' WHERE categoryname = 'Kitchen'")
             Server.AddOrderLine("24", "Kitchen", "Goulash")
             S.ShowTab(0)
-            Dim since As Date = Now
+            Dim since As Date = Now, seen As Integer = S.Messages().Count
             S.Run(Sub()
                       S.Item(Of Timer)("tmrPrinter").Interval = 500
                       S.Item(Of MenuItem)("mnuStartPrintMon").PerformClick()
@@ -27,6 +27,11 @@ Namespace Program
             Assert.Equal(Server.Texts.GetString("InfPrintmonEnabled"), S.Messages().Last())
             Assert.Contains("Goulash", Server.PrintedSince(since))
             Assert.True(Server.WaitFor(Function() Convert.ToBoolean(Server.Scalar("SELECT printed FROM orders WHERE prodname = 'Goulash'"))))
+            ' A line of a category that is not in the list goes to the default printer.
+            Server.AddOrderLine("24", "Bar", "Mojito")
+            S.ShowTab(0)
+            Assert.True(Server.WaitFor(Function() Convert.ToBoolean(Server.Scalar("SELECT printed FROM orders WHERE prodname = 'Mojito'"))))
+            Assert.DoesNotContain(S.Messages().Skip(seen), Function(m) m.Contains("Exception"))
             S.Run(Sub() S.Item(Of MenuItem)("mnuStartPrintMon").PerformClick(), Dialogs.Reply(DialogResult.OK))
             Assert.Equal(Server.Texts.GetString("InfPrintmonDisabled"), S.Messages().Last())
             Assert.False(S.Run(Function() S.Item(Of Timer)("tmrPrinter").Enabled))
@@ -49,11 +54,19 @@ Namespace Program
                             Dialogs.Find(Of TextBox)(f, "txtInvoicetext").Text = "Merci"
                             Dialogs.Find(Of Button)(f, "btnZoekAfbProg").PerformClick()
                             Dialogs.Find(Of CheckBox)(f, "chkComplMandatory").Checked = True
+                            Dialogs.Find(Of Control)(f, "numPrintInterval").Text = "40"
+                            ' An emptied port box only asks for a restart.
+                            Dim port As TextBox = Dialogs.Find(Of TextBox)(f, "txtPortNum")
+                            port.Text = ""
+                            Server.Raise(port, "OnValidating", New ComponentModel.CancelEventArgs())
+                            port.Text = "10200"
                             Dialogs.Find(Of Button)(f, "btnSave").PerformClick()
                         End Sub)
             Try
                 Assert.Equal("My Restaurant|10200|invoiceA4.rpt", loaded)
                 Assert.Equal("Chez Test", S.Run(Function() S.Item(Of Label)("lblCompanyName").Text))
+                Assert.Contains(Server.Texts.GetString("InfPleaseRestart"), S.Messages())
+                Assert.Equal(40000, S.Run(Function() S.Item(Of Timer)("tmrPrinter").Interval))
                 Assert.NotNull(S.Run(Function() S.Item(Of PictureBox)("picCompany").Image))
                 Assert.Equal("Merci", Server.Scalar("SELECT factuurtekst FROM generalsettings"))
                 Assert.Equal(New FileInfo(Logo).Length + 1, DirectCast(Server.Scalar("SELECT afbeeldingprog FROM generalsettings"), Byte()).Length)
@@ -79,7 +92,7 @@ Namespace Program
         <Fact>
         Public Sub PartnerBrandingNeedsItsPasswordAndShowsThePartnerLogo()
             Dim partnerLogo As String = Path.Combine(Application.StartupPath, "partner.jpg")
-            Dim tries As New Queue(Of String)({"wrong", "turnover"})
+            Dim tries As New Queue(Of String)({"wrong", "turnover", "wrong"})
             Try
                 For Each attempt As Integer In {1, 2}
                     WithOptions(Sub(f)
@@ -96,12 +109,16 @@ Namespace Program
                                                        p.DialogResult = DialogResult.OK
                                                    End If
                                                End Sub
+                                    Server.Raise(f, "OnKeyUp", New KeyEventArgs(Keys.Alt Or Keys.X))
                                     Server.Raise(f, "OnKeyUp", New KeyEventArgs(Keys.Alt Or Keys.P))
                                     f.DialogResult = DialogResult.Cancel
                                 End Sub)
                     Assert.Equal(attempt = 2, File.Exists(partnerLogo))
                 Next
                 Assert.NotNull(S.Run(Function() S.Item(Of PictureBox)("picPartner").Image))
+                ' The main window opens it with the same keys.
+                S.Run(Sub() Server.Raise(S.Form, "OnKeyUp", New KeyEventArgs(Keys.Alt Or Keys.L)), Sub(p, text) Dialogs.Enter(p, "txtPassword", tries.Dequeue(), "btnLogin"))
+                Assert.Empty(tries)
             Finally
                 File.Delete(partnerLogo)
             End Try
@@ -133,18 +150,22 @@ Namespace Program
         <Fact>
         Public Sub StatisticsNeedThePasswordAndReportTheChosenDates()
             Server.AddOrderLine("27", "Kitchen", "Counted soup")
+            ' The dates go back over the year's end.
+            Dim first As Date = New Date(Today.Year, 1, 1).AddDays(-2)
+            Server.AddOrderLine("27", "Kitchen", "Old year soup", first.AddDays(1))
             S.Run(Sub() S.Item(Of MenuItem)("mnuStats").PerformClick(), Sub(f, text) If f.Name = "frmLogin" Then Dialogs.Enter(f, "txtKey", "digiwaiter", "btnLogin") Else f.DialogResult = DialogResult.OK)
             Dim report As String = S.Run(Function()
                                              Dim reports As Form = Application.OpenForms.Cast(Of Form)().First(Function(f) f.Name = "frmReports")
-                                             Dialogs.Find(Of MonthCalendar)(reports, "MonthCalendar1").SetSelectionRange(Today, Today)
+                                             Dialogs.Find(Of MonthCalendar)(reports, "MonthCalendar1").SetSelectionRange(first, Today)
                                              Dialogs.Find(Of Button)(reports, "btnPrint").PerformClick()
                                              Dim text As String = Dialogs.Find(Of Control)(reports, "crvwReports").Controls(0).Text
                                              reports.Close()
                                              Return text
                                          End Function)
             Assert.Contains("Stats.rpt", report)
-            Assert.Contains("FromDate: " & Today.ToString(), report)
+            Assert.Contains("FromDate: " & first.ToString(), report)
             Assert.Contains("Counted soup", report)
+            Assert.Contains("Old year soup", report)
 
             S.Run(Sub() S.Item(Of MenuItem)("mnuStats").PerformClick(), Sub(f, text) If f.Name = "frmLogin" Then Dialogs.Enter(f, "txtKey", "wrong", "btnLogin") Else f.DialogResult = DialogResult.OK)
             Assert.Equal(Server.Texts.GetString("InfNoAccess2Module"), S.Messages().Last())

@@ -31,7 +31,7 @@ Namespace Program
         <Fact>
         Public Sub OrdersTabFiltersByDateAndClosedTicksUpdatesAndDeletes()
             Server.AddOrderLine("20", "Drinks", "Lemonade")
-            ' Three days away, within this year: the orders tab compares dates as month-day-year text.
+            ' Three days away.
             Dim other As Date = If(Today.DayOfYear > 3, Today.AddDays(-3), Today.AddDays(3))
             Server.AddOrderLine("20", "Drinks", "Old wine", other)
             Server.AddOrderLine("20", "Drinks", "Closed tea", closed:=1)
@@ -53,13 +53,28 @@ Namespace Program
                   End Sub, Dialogs.Reply(DialogResult.OK))
             Assert.Equal(True, Server.Scalar("SELECT gereed FROM orders WHERE prodname = 'Lemonade'"))
 
-            ' Delete the old line.
+            ' Delete the old line, the newest shown, first in the grid sorted newest first as a click on its header does.
             S.Run(Sub()
-                      S.Item(Of DataGrid)("dgOrder").CurrentRowIndex = Array.IndexOf(Tables(), "20/Old wine")
+                      Orders().DefaultView.Sort = "ordernummer DESC"
+                      S.Item(Of DataGrid)("dgOrder").CurrentRowIndex = 0
                       S.Item(Of Button)("btnDelete").PerformClick()
+                      Orders().DefaultView.Sort = ""
                   End Sub, Dialogs.Reply(DialogResult.OK))
             Assert.Equal(0L, Server.Scalar("SELECT count(*) FROM orders WHERE prodname = 'Old wine'"))
             Assert.Equal(1L, Server.Scalar("SELECT count(*) FROM orders WHERE prodname = 'Lemonade'"))
+
+            ' Dates over the year's end hold the orders of both years, on the orders tab and on the bill.
+            Dim newYear As New Date(Today.Year, 1, 1)
+            Server.AddOrderLine("20", "Drinks", "Midnight punch", newYear.AddDays(-1))
+            SelectDates(newYear.AddDays(-2), newYear.AddDays(1))
+            Assert.Contains("20/Midnight punch", Tables())
+            S.ShowTab(1)
+            Assert.Contains("Midnight punch", S.Run(Function()
+                                                       S.Item(Of NumericUpDown)("NumTable").Value = 20
+                                                       S.Item(Of CheckBox)("chkPrint2Printer").Checked = False
+                                                       S.Item(Of Button)("btnPrint").PerformClick()
+                                                       Return S.Item(Of Control)("CrystalReportViewer1").Controls(0).Text
+                                                   End Function))
             SelectDates(Today, Today)
         End Sub
 

@@ -18,11 +18,14 @@ Namespace Program
 
         <Fact>
         Public Sub ProductsVatEmployeesAndMemosAreSaved()
+            ' The first VAT rates of an empty list.
+            Server.Execute("DELETE FROM vatpct")
             S.ShowTab(3)
             S.Run(Sub()
                       Table("dgProducts").Rows.Add(20, "Tea", 1.8D, True, 1, DBNull.Value, 0, False, "TEA")
                       S.Item(Of Button)("btnSaveProd").PerformClick()
                       Table("dgVAT").Rows.Add(DBNull.Value, 21)
+                      Table("dgVAT").Rows.Add(DBNull.Value, 0)
                       S.Item(Of Button)("btnSaveTax").PerformClick()
                       Table("dgEmployee").Rows.Add(DBNull.Value, "Carl")
                       S.Item(Of Button)("btnSaveEmployee").PerformClick()
@@ -30,8 +33,10 @@ Namespace Program
                       S.Item(Of Button)("btnSaveMemo").PerformClick()
                   End Sub, Dialogs.Reply(DialogResult.OK))
             Assert.Equal("Tea", Server.Scalar("SELECT ProdName FROM products WHERE Artikelnummer = 20"))
-            Assert.Equal(2L, Server.Scalar("SELECT vatid FROM vatpct WHERE vatpct = 21"))
+            Assert.Equal(1L, Server.Scalar("SELECT vatid FROM vatpct WHERE vatpct = 21"))
+            Assert.Equal(2L, Server.Scalar("SELECT vatid FROM vatpct WHERE vatpct = 0"))
             Assert.Equal(1L, Server.Scalar("SELECT count(*) FROM employee WHERE Name = 'Carl'"))
+            Assert.Equal(CLng(Server.Scalar("SELECT Id FROM employee WHERE Name = 'Carl'")), S.Run(Function() CLng(Table("dgEmployee").Select("Name = 'Carl'")(0)("Id"))))
             Assert.Equal(1L, Server.Scalar("SELECT count(*) FROM memotext WHERE memotext = 'Extra hot'"))
             Dim saved As List(Of String) = S.Messages()
             For Each text As String In {"InfItemSetSaved", "InfTaxSaved", "InfEmpSaved", "InfMemoSetSaved"}
