@@ -30,6 +30,9 @@ Public Class NoNullBoolColumn
 
     Protected Overrides Sub Edit(ByVal source As System.Windows.Forms.CurrencyManager, ByVal rowNum As Integer, ByVal bounds As System.Drawing.Rectangle, ByVal [readOnly] As Boolean)
 
+        ' A read-only column or grid keeps its value
+        If [readOnly] OrElse Me.ReadOnly Then Exit Sub
+
         ' If current value is the false value then set to true
         If FalseValue.Equals(GetColumnValueAtRow(source, rowNum)) Then
             SetColumnValueAtRow(source, rowNum, TrueValue)
