@@ -34,7 +34,7 @@ Public Class frmPartner
             Try
                 'Holt das eigene Partnerlogo an die PictureBox
                 Using oPictureStream As New IO.FileStream(Application.StartupPath & "\" & My.Settings.PartnerLogo, IO.FileMode.Open), partnerLogo As New Bitmap(oPictureStream) 'Bitmap erzeugen aus Stream
-                    picPartner.Image = New Bitmap(partnerLogo) 'die Kopie braucht den Stream nicht mehr
+                    picPartner.Image = New Bitmap(partnerLogo) ' the copy no longer needs the stream
                 End Using
                 ' Images over 90 high or 120 wide are stretched to the box, and smaller ones are
                 ' centered at their own size. A 100 × 80 image is centered, but a 130 × 80 image
@@ -167,8 +167,9 @@ Public Class frmPartner
         'Holt die Endung der Datei und speichert sie im tag.Value
         Try
             picPartner.Tag = IO.Path.GetExtension(MyFileName)
-            'Bild aus dem Open-Dialog an die PictureBox >picPartner< zuweisen; das vorige geht, wenn das Hauptfenster es nicht zeigt
+            ' The picture it replaces is released unless the main window shows it.
             If picPartner.Image IsNot Nothing AndAlso picPartner.Image IsNot MainForm.picPartner.Image Then picPartner.Image.Dispose()
+            'Bild aus dem Open-Dialog an die PictureBox >picPartner< zuweisen
             picPartner.Image = Image.FromFile(MyFileName)
         Catch tryerror As Exception
             MsgBox(My.Resources.ErrLoadFile, vbCritical, MainForm.Text)
