@@ -244,8 +244,8 @@ Partial Public Class MainForm
     End Sub
 
     Private Function CheckClientConnections(Optional ByVal MyClientName As String = "") As Boolean
+        Dim oldDic As New ArrayList
         Try
-            Dim oldDic As Object
             Dim clientridho As DictionaryEntry
             ' With no clients connected, every name counts as free.
             If clients.Count = 0 Then Return True
@@ -256,7 +256,7 @@ Partial Public Class MainForm
                 If recipient.SendConChecker("RUOK?") = False Then
                     Log(CStr(clientridho.Key) & " has left unexpected!", LogWriter)
                     DisconnectUser(recipient)
-                    oldDic = clientridho.Key
+                    oldDic.Add(clientridho.Key)
                     ' This changes only the local copy of the entry, not the Hashtable. It
                     ' keeps a dead client's name from matching MyClientName on the next line.
                     clientridho.Key = ""
@@ -266,14 +266,17 @@ Partial Public Class MainForm
                 If CStr(clientridho.Key) = MyClientName Then Return False
 
             Next
-            ' Removal waits until after the loop because a Hashtable cannot be changed while
-            ' it is being enumerated.
-            If Not IsNothing(oldDic) Then clients.Remove(oldDic)
             Return True
 
         Catch ex As Exception
             Log("CHECKCLIENTCONNECTIONS" & ex.ToString, Me.LogWriter)
             Return False
+        Finally
+            ' Removal waits until after the loop because a Hashtable cannot be changed while
+            ' it is being enumerated. Every dead client goes, also after an early return.
+            For Each oldKey As Object In oldDic
+                clients.Remove(oldKey)
+            Next
         End Try
 
     End Function
