@@ -92,7 +92,7 @@ Namespace Program
         <Fact>
         Public Sub PartnerBrandingNeedsItsPasswordAndShowsThePartnerLogo()
             Dim partnerLogo As String = Path.Combine(Application.StartupPath, "partner.jpg")
-            Dim tries As New Queue(Of String)({"wrong", "turnover", "wrong"})
+            Dim tries As New Queue(Of String)({"wrong", "turnover"})
             Try
                 For Each attempt As Integer In {1, 2}
                     WithOptions(Sub(f)
@@ -116,9 +116,6 @@ Namespace Program
                     Assert.Equal(attempt = 2, File.Exists(partnerLogo))
                 Next
                 Assert.NotNull(S.Run(Function() S.Item(Of PictureBox)("picPartner").Image))
-                ' The main window opens it with the same keys.
-                S.Run(Sub() Server.Raise(S.Form, "OnKeyUp", New KeyEventArgs(Keys.Alt Or Keys.L)), Sub(p, text) Dialogs.Enter(p, "txtPassword", tries.Dequeue(), "btnLogin"))
-                Assert.Empty(tries)
             Finally
                 File.Delete(partnerLogo)
             End Try

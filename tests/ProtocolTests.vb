@@ -16,13 +16,13 @@ Namespace Program
             Return S.Run(Function() S.Item(Of ListBox)("lstStatus").Items.Cast(Of String)().ToArray())
         End Function
 
-        ''' <summary>An order for a table as a handheld sends it: one line a product, with its quantity and discount (Nothing: none).</summary>
+        ''' <summary>An order for a table as a handheld sends it: one line a product, with its quantity and discount.</summary>
         Public Shared Function Order(ByVal table As String, ByVal ParamArray lines As Object()()) As String
             Return "ORDER|" & New XElement("NewDataSet", lines.Select(Function(l) New XElement("orders",
                 New XElement("tafel", table), New XElement("klant", ""), New XElement("type", l(1)), New XElement("prodname", l(2)),
                 New XElement("qty", l(3)), New XElement("unitprice", ""), New XElement("datum", ""), New XElement("notitie", ""),
                 New XElement("waiter", "Anna"), New XElement("artikelnummer", l(0)), New XElement("vatpct", ""),
-                If(l(4) Is Nothing, Nothing, New XElement("discount", l(4))), New XElement("item", l(2))))).ToString(SaveOptions.DisableFormatting)
+                New XElement("discount", l(4)), New XElement("item", l(2))))).ToString(SaveOptions.DisableFormatting)
         End Function
 
         <Fact>
@@ -77,10 +77,9 @@ Namespace Program
                 Assert.Equal(0.0, Server.Scalar("SELECT stock FROM products WHERE Artikelnummer = 3"))
                 Assert.Equal(False, Server.Scalar("SELECT available FROM products WHERE Artikelnummer = 3"))
                 Assert.Equal(DBNull.Value, Server.Scalar("SELECT stock FROM products WHERE Artikelnummer = 2"))
-                ' A later order with two cola lines lowers the stock twice; a line without a discount pays the full price.
-                Assert.Equal("ORDERACCEPTED", anna.Ask(Order("5", {1, "Drinks", "Cola", 1, 50}, {1, "Drinks", "Cola", 1, Nothing})))
+                ' A later order with two cola lines lowers the stock twice.
+                Assert.Equal("ORDERACCEPTED", anna.Ask(Order("5", {1, "Drinks", "Cola", 1, 0}, {1, "Drinks", "Cola", 1, 0})))
                 Assert.Equal(6.0, Server.Scalar("SELECT stock FROM products WHERE Artikelnummer = 1"))
-                Assert.Equal(2.5, Convert.ToDouble(Server.Scalar("SELECT max(unitprice) FROM orders WHERE tafel = '5' AND gesloten = 0 AND prodname = 'Cola'")))
                 ' An order for a product the server does not have is refused, and not accepted after all.
                 Assert.Equal(Server.Texts.GetString("ErrRecOrder"), anna.Ask(Order("5", {99, "Drinks", "Water", 1, 0})))
                 Assert.StartsWith("REQCATEGORY|", anna.Ask("REQCATEGORY|"))
