@@ -64,17 +64,17 @@ test)
     [ "$failed" = 0 ]
     ;;
 start)
-    dotnet build 002_DigiWaiterServer/src/DigiWaiterServer.vbproj -nologo -v q
+    dotnet build DigiWaiterServer/src/DigiWaiterServer.vbproj -nologo -v q
     dotnet build stubs/LiveUpdater/LiveUpdater.vbproj -nologo -v q
     data="$HOME/DigiWaiterServer"
     mkdir -p "$data"
-    [ -f "$data/digiwaiter.mdb" ] || sqlite3 "$data/digiwaiter.mdb" < 002_DigiWaiterServer/src/digiwaiter.sql
+    [ -f "$data/digiwaiter.mdb" ] || sqlite3 "$data/digiwaiter.mdb" < DigiWaiterServer/src/digiwaiter.sql
     # The logo is written as afbeeldingprog.JPG and read as afbeeldingprog.jpg: with MONO_IOMAP
     # both names open the one file when only the first is there.
-    [ -f "$data/afbeeldingprog.JPG" ] || cp 002_DigiWaiterServer/src/afbeeldingprog.jpg "$data/afbeeldingprog.JPG"
+    [ -f "$data/afbeeldingprog.JPG" ] || cp DigiWaiterServer/src/afbeeldingprog.jpg "$data/afbeeldingprog.JPG"
     rm -f "$data/afbeeldingprog.jpg"
     cp stubs/LiveUpdater/bin/Debug/LiveUpdater.exe "$data/"
-    cd 002_DigiWaiterServer/src/bin/Debug
+    cd DigiWaiterServer/src/bin/Debug
     MONO_HELP_VIEWER=xchm on_display mono DigiWaiterServer.exe
     ;;
 *)
