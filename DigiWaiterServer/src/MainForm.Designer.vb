@@ -72,6 +72,13 @@ Partial Class MainForm
     Friend WithEvents NPMain As PureComponents.NicePanel.NicePanel
     Friend WithEvents NPPrint As PureComponents.NicePanel.NicePanel
     Friend WithEvents btnPrintSpecial As System.Windows.Forms.Button
+    Friend WithEvents btnImportExcelRows As System.Windows.Forms.Button
+    Friend WithEvents btnRefreshSettings As System.Windows.Forms.Button
+    Friend WithEvents splitOrderGrid As System.Windows.Forms.SplitContainer
+    Friend WithEvents btnDelete As System.Windows.Forms.Button
+    Friend WithEvents lblDonate As System.Windows.Forms.Label
+    Friend WithEvents btnDonate As System.Windows.Forms.Button
+    Friend WithEvents mnuBugReport As System.Windows.Forms.MenuItem
 
     'NOTE: The following procedure is required by the Windows Form Designer
     'It can be modified using the Windows Form Designer.  
