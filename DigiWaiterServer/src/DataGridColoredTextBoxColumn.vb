@@ -5,7 +5,7 @@ Public Class DataGridColoredTextBoxColumn
 
     Inherits DataGridTextBoxColumn
 
-    Protected Overrides Sub Paint(ByVal g As System.Drawing.Graphics, ByVal bounds As System.Drawing.Rectangle, ByVal source As System.Windows.Forms.CurrencyManager, ByVal rowNum As Integer, ByVal backBrush As System.Drawing.Brush, ByVal foreBrush As System.Drawing.Brush, ByVal ByValalignToRight As Boolean)
+    Protected Overrides Sub Paint(ByVal g As System.Drawing.Graphics, ByVal bounds As System.Drawing.Rectangle, ByVal source As System.Windows.Forms.CurrencyManager, ByVal rowNum As Integer, ByVal backBrush As System.Drawing.Brush, ByVal foreBrush As System.Drawing.Brush, ByVal alignToRight As Boolean)
 
         Try
             backBrush = New LinearGradientBrush(bounds, Color.FromArgb(175, 219, 231), Color.FromArgb(214, 211, 206), _

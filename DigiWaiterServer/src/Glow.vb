@@ -18,12 +18,12 @@ Public Class Glow
         Dim RedText As Short, GreenText As Short, BlueText As Short
         Dim ColIndex As Short
 
-        ' : True for mouse enter, False for mouse leave.
+        ' True for mouse enter, False for mouse leave.
         Select Case Hovering
 
             ' Mouse leaves the control
             Case False
-                '  : From ActiveCaption to Control
+                ' From ActiveCaption to Control
                 Red1 = SystemColors.ActiveCaption.R
                 Green1 = SystemColors.ActiveCaption.G
                 Blue1 = SystemColors.ActiveCaption.B
@@ -38,10 +38,10 @@ Public Class Glow
                 TextGreenDiff = SystemColors.ControlText.G
                 TextBlueDiff = SystemColors.ControlText.B
 
-                ' : True: Mouse enters/hovers the control
+                ' True: Mouse enters/hovers the control
                 ' From control to activecaption
             Case True
-                '  : From Control to ActiveCaption
+                ' From Control to ActiveCaption
                 Red1 = SystemColors.Control.R
                 Green1 = SystemColors.Control.G
                 Blue1 = SystemColors.Control.B
@@ -63,7 +63,7 @@ Public Class Glow
         ' r1 (+ or -)= (r2 - r1) / 16
         ' g1 (+ or -)= (g2 - g1) / 16
         ' b1 (+ or -)= (b2 - b1) / 16
-        ' : Find the difference between them 
+        ' Find the difference between them 
         RedDiff = CInt((Red2 - Red1) / 16)
         GreenDiff = CInt((Green2 - Green1) / 16)
         BlueDiff = CInt((Blue2 - Blue1) / 16)
@@ -73,13 +73,13 @@ Public Class Glow
         TextBlueDiff = CInt((TextBlueDiff - BlueText) / 16)
 
 
-        ' : Current Color Values
+        ' Current Color Values
         Red = Red1
         Green = Green1
         Blue = Blue1
 
         ' Fade the colors over the set time - 200 ms
-        For ColIndex = 0 To 14 ' : Loop counter
+        For ColIndex = 0 To 14 ' Loop counter
 
 
             ' Fade color values
@@ -91,7 +91,7 @@ Public Class Glow
             GreenText += TextGreenDiff
             BlueText += TextBlueDiff
 
-            ' : Too low values (beneath 0) exceptions
+            ' Too low values (beneath 0) exceptions
             If Red < 0 Then Red = 0
             If RedText < 0 Then RedText = 0
 
@@ -100,17 +100,17 @@ Public Class Glow
             ctrl.ForeColor = Color.FromArgb(RedText, GreenText, BlueText)
             ctrl.Refresh()
 
-            ' : Sleep
+            ' Sleep
             System.Threading.Thread.Sleep(30 - (ColIndex * 2))
         Next
 
-        ' : Failsafe, to make sure the end values are set right.
+        ' Failsafe, to make sure the end values are set right.
         If Hovering = False Then
-            ' : If mouse leaves control
+            ' If mouse leaves control
             ctrl.BackColor = SystemColors.Control
             ctrl.ForeColor = SystemColors.ControlText
         ElseIf Hovering = True Then
-            ' : Else if mouse enters the control
+            ' Else if mouse enters the control
             ctrl.BackColor = SystemColors.ActiveCaption
             ctrl.ForeColor = SystemColors.ActiveCaptionText
         End If

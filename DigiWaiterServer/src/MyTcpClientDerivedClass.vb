@@ -4,7 +4,7 @@ Public Class MyTcpClientDerivedClass
 
     Inherits TcpClient
 
-    ' : Must be public instead of protected?
+    ' Must be public instead of protected?
     ' error msg: 'Protected' inside A 'Public Class' may not be marked as 'Overrides'.
     Public Overloads Property Client() As Socket
         Get
