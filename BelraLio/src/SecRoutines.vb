@@ -84,23 +84,23 @@ Public Class SecRoutines
 
     Public Function PasswordMatchesInput() As Boolean
         Dim cnt As Integer
-        Dim e As XmlTextReader
+        Dim reader As XmlTextReader
         Dim location As String
         'Array to store key=value pairs
         Dim val(1) As String
-        Dim dbname As String
+        Dim storedKey As String
         location = IOTool.GetThisDir() + "\install.xml"
         'Check if file exists
         If File.Exists(location) Then
-            e = New XmlTextReader(location)
-            e.XmlResolver = Nothing
-            e.WhitespaceHandling = WhitespaceHandling.None
-            e.Normalization = False
+            reader = New XmlTextReader(location)
+            reader.XmlResolver = Nothing
+            reader.WhitespaceHandling = WhitespaceHandling.None
+            reader.Normalization = False
             'Make sure we only look at nodes
-            While e.Read
-                If e.NodeType = XmlNodeType.Element And e.Name = "VAL" Then
+            While reader.Read
+                If reader.NodeType = XmlNodeType.Element And reader.Name = "VAL" Then
                     'Set next item in array to the value of the key attribute
-                    val(cnt) = e.GetAttribute("value")
+                    val(cnt) = reader.GetAttribute("value")
                     'Decrypt the stored key
                     Dim KeyBytes() As Byte = Crypto.ConvertFromHexString(val(cnt))
                     KeyBytes = Crypto.Decrypt("ASCII", KeyBytes)
@@ -111,7 +111,7 @@ Public Class SecRoutines
                     Select Case cnt
                         Case 0
                             'Key in file
-                            dbname = MyEncoder.GetString(KeyBytes, 0, KeyBytes.Length)
+                            storedKey = MyEncoder.GetString(KeyBytes, 0, KeyBytes.Length)
                             Exit Select
                         Case 1
                             'any other value stored in case required in future
@@ -124,13 +124,13 @@ Public Class SecRoutines
                     cnt += 1
                 End If
             End While
-            e.Close()
+            reader.Close()
         Else
             MsgBox(My.Resources.ErrPasswordNotFound, vbInformation, "Password Checker")
             Return False
         End If
 
-        If key = CheckPass(dbname) Then
+        If key = CheckPass(storedKey) Then
             Return True
         Else
             Return False
@@ -142,8 +142,8 @@ Public Class SecRoutines
         Get
             Return m_key
         End Get
-        Set(ByVal ComputerKPClass As String)
-            m_key = ComputerKPClass
+        Set(ByVal value As String)
+            m_key = value
         End Set
     End Property
 
@@ -151,8 +151,8 @@ Public Class SecRoutines
         Get
             Return m_FileKey
         End Get
-        Set(ByVal ComputerKPClass As String)
-            m_FileKey = ComputerKPClass
+        Set(ByVal value As String)
+            m_FileKey = value
         End Set
     End Property
 
@@ -160,8 +160,8 @@ Public Class SecRoutines
         Get
             Return m_KeyValid
         End Get
-        Set(ByVal ComputerKPClass As Boolean)
-            m_KeyValid = ComputerKPClass
+        Set(ByVal value As Boolean)
+            m_KeyValid = value
         End Set
     End Property
 

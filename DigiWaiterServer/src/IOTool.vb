@@ -195,17 +195,17 @@ Public Class IOTool
         Dim jEngine As New JetEngine
 
         ' First save filenames
-        Dim SsKey1, SsKey2 As String
-        SsKey1 = General.programdata & "digiwaiter.mdb"
-        SsKey2 = General.programdata & "digiwaiter2.mdb"
+        Dim DatabaseFile, CompactedFile As String
+        DatabaseFile = General.programdata & "digiwaiter.mdb"
+        CompactedFile = General.programdata & "digiwaiter2.mdb"
 
         ' Compact and repair to digiwaiter2
         Try
-            jEngine.CompactDatabase("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & SsKey1, "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & SsKey2 & ";Jet OLEDB:Engine Type=5")
+            jEngine.CompactDatabase("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & DatabaseFile, "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & CompactedFile & ";Jet OLEDB:Engine Type=5")
 
             ' here we overwrite existing file
-            File.Copy(SsKey2, SsKey1, True)  ' Copy existing file to backup file. 
-            File.Delete(SsKey2)
+            File.Copy(CompactedFile, DatabaseFile, True)
+            File.Delete(CompactedFile)
 
             Return True
 

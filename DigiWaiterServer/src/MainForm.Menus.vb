@@ -329,7 +329,7 @@ Partial Public Class MainForm
     Private Delegate Sub DelegateConnectUserHelper(ByVal userName As String, ByVal sender As UserConnection)
     Private Delegate Sub DelegateHelper()
     Private Delegate Sub DelegateRefreshHelper(ByVal MyControl As Control)
-    Private Delegate Sub DelegateTextHelper(ByVal MyTest As String)
+    Private Delegate Sub DelegateTextHelper(ByVal MyText As String)
 #End Region
 
 End Class

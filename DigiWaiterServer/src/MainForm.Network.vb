@@ -362,7 +362,7 @@ Partial Public Class MainForm
                     Exit Sub
                 End If
 
-                If CheckIllegalString("<data_end>", data) = False Then
+                If CheckIllegalString(Terminator, data) = False Then
                     ConnectUser(tokens(1), sender)
                     PlaySound("DigiWaiterServer.ready.wav")
                 Else

@@ -246,24 +246,24 @@ Partial Public Class MainForm
     Private Function CheckClientConnections(Optional ByVal MyClientName As String = "") As Boolean
         Dim oldDic As New ArrayList
         Try
-            Dim clientridho As DictionaryEntry
+            Dim aClient As DictionaryEntry
             ' With no clients connected, every name counts as free.
             If clients.Count = 0 Then Return True
-            For Each clientridho In clients
-                Dim recipient As UserConnection = CType(clientridho.Value, UserConnection)
+            For Each aClient In clients
+                Dim recipient As UserConnection = CType(aClient.Value, UserConnection)
                 ' Each client is probed with "RUOK?". A client that fails the probe is logged,
                 ' disconnected and queued for removal.
                 If recipient.SendConChecker("RUOK?") = False Then
-                    Log(CStr(clientridho.Key) & " has left unexpected!", LogWriter)
+                    Log(CStr(aClient.Key) & " has left unexpected!", LogWriter)
                     DisconnectUser(recipient)
-                    oldDic.Add(clientridho.Key)
+                    oldDic.Add(aClient.Key)
                     ' This changes only the local copy of the entry, not the Hashtable. It
                     ' keeps a dead client's name from matching MyClientName on the next line.
-                    clientridho.Key = ""
+                    aClient.Key = ""
                 End If
                 ' Returns False as soon as the given name belongs to a client still in the
                 ' table.
-                If CStr(clientridho.Key) = MyClientName Then Return False
+                If CStr(aClient.Key) = MyClientName Then Return False
 
             Next
             Return True

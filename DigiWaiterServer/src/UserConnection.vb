@@ -72,7 +72,7 @@ Public Class UserConnection
                 If MainClient.GetStream.CanWrite Then
 
                     ' Convert string to byte-array
-                    msg = Encoding.UTF8.GetBytes(Data & "<data_end>")
+                    msg = Encoding.UTF8.GetBytes(Data & Terminator)
 
                     ' Send a packet to the client
                     MainClient.GetStream.BeginWrite(msg, 0, msg.Length, New AsyncCallback(AddressOf MyStreamWriterCallBack), Nothing)
@@ -95,7 +95,7 @@ Public Class UserConnection
                 If MainClient.GetStream.CanWrite Then
 
                     ' Convert string to byte-array
-                    msg = Encoding.ASCII.GetBytes(Data & "<data_end>")
+                    msg = Encoding.ASCII.GetBytes(Data & Terminator)
 
                     ' Send a packet to the client
                     MainClient.GetStream.BeginWrite(msg, 0, msg.Length, New AsyncCallback(AddressOf MyStreamWriterCallBack), Nothing)
