@@ -47,8 +47,8 @@ namespace BelraLio
         {
             // The cases below are ASCII codes: 48–57 digits, 8 backspace, 13 enter, 45 minus, 46
             // period.
-            var fKeyAscii = Strings.Asc(e.KeyChar);
-            switch (fKeyAscii)
+            var keyAscii = Strings.Asc(e.KeyChar);
+            switch (keyAscii)
             {
                 case 48:
                 case 49:
@@ -70,17 +70,17 @@ namespace BelraLio
                     {
                         if (PositiveOnly)
                         {
-                            fKeyAscii = 0;
+                            keyAscii = 0;
                         }
                         else
                         {
                             // InStr is 1-based and returns 0 when absent, so any minus already in
                             // Text blocks another, even one inside the selection that typing would
                             // replace.
-                            if (Strings.InStr(Text, "-") != 0) fKeyAscii = 0;
+                            if (Strings.InStr(Text, "-") != 0) keyAscii = 0;
                             // A minus is accepted only with the caret at position 0, so it can
                             // only be a leading sign.
-                            if (SelectionStart != 0) fKeyAscii = 0;
+                            if (SelectionStart != 0) keyAscii = 0;
                         }
 
                         break;
@@ -90,13 +90,13 @@ namespace BelraLio
                     {
                         if (IntegerOnly)
                         {
-                            fKeyAscii = 0;
+                            keyAscii = 0;
                         }
                         else
                         {
                             // This checks the whole Text as for the minus, allowing at most one
                             // point.
-                            if (Strings.InStr(Text, ".") != 0) fKeyAscii = 0;
+                            if (Strings.InStr(Text, ".") != 0) keyAscii = 0;
                         }
 
                         break;
@@ -104,14 +104,14 @@ namespace BelraLio
 
                 default:
                     {
-                        fKeyAscii = 0;
+                        keyAscii = 0;
                         break;
                     }
             }
 
             // Zero marks a rejected key; setting Handled stops the character from reaching the
             // text.
-            if (fKeyAscii == 0)
+            if (keyAscii == 0)
                 e.Handled = true;
             else
                 e.Handled = false;

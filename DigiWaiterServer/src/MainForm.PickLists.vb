@@ -546,8 +546,7 @@ Partial Public Class MainForm
         Dim MyDlgResult As Long
         Dim MyIOTool As New IOTool
         MyDlgResult = MsgBox(My.Resources.QstWant2Check4Updates, MsgBoxStyle.OkCancel, Assembly.GetExecutingAssembly().GetName().Name)
-        ' A result of 1 is OK.
-        If MyDlgResult = 1 Then
+        If MyDlgResult = MsgBoxResult.Ok Then
             Try
                 ' The program ends only once the updater has started. Application.Exit returns to
                 ' this handler, and the message loop ends after the handler returns.

@@ -895,7 +895,7 @@ Public Class CustomPrintDocument
         MyBase.new()
 
     End Sub
-    Public Sub d(ByVal data As System.IO.StreamReader)
+    Public Sub SetDataToPrint(ByVal data As System.IO.StreamReader)
         dataToPrint = data
     End Sub
     Protected Overrides Sub OnBeginPrint(ByVal e As System.Drawing.Printing.PrintEventArgs)
