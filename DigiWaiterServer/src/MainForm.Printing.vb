@@ -474,8 +474,6 @@ Partial Public Class MainForm
 
     Private Function FillTotalPickDS() As String
         Dim myIOTool As IOTool = New IOTool
-        Dim MyTempStr As String
-        MyTempStr = "MyPick.xml"
 
         MyTotalAdapter.SelectCommand = New OleDb.OleDbCommand("SELECT * FROM ORDERS WHERE Gereed = 0 AND Gesloten = 0", myConn)
         If Not IsNothing(MyTotalPickDs.Tables("MyTotal")) Then

@@ -75,7 +75,7 @@ Public Class frmReports
     Private Sub btnPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrint.Click
         CreatePrintDataSet()
         'get the name of a report  
-        If Not Logon2DBase(CStr("Stats.rpt")) Then Exit Sub
+        If Not Logon2DBase("Stats.rpt") Then Exit Sub
         PassParam()
         crvwReports.ReportSource = crReportDocument
         crvwReports.DisplayToolbar = True
